@@ -1,0 +1,174 @@
+Public Class Win32_DesktopMonitor
+
+    Public Shared Function Availability(Value As Integer) As String
+        Dim result As String = ""
+        Select Case Value
+            Case 1 'Other
+                result = "Other"
+            Case 2 'Unknown
+                result = "Unknown"
+            Case 3 'Running or Full Power
+                result = "Running or Full Power"
+            Case 4 'Warning
+                result = "Warning"
+            Case 5 'In Test
+                result = "In Test"
+            Case 6 'Not Applicable
+                result = "Not Applicable"
+            Case 7 'Power Off
+                result = "Power Off"
+            Case 8 'Off Line
+                result = "Off Line"
+            Case 9 'Off Duty
+                result = "Off Duty"
+            Case 10 'Degraded
+                result = "Degraded"
+            Case 11 'Not Installed
+                result = "Not Installed"
+            Case 12 'Install Error
+                result = "Install Error"
+            Case 13 'Power Save - Unknown
+                result = "Power Save - Unknown"
+            Case 14 'Power Save - Low Power Mode
+                result = "Power Save - Low Power Mode"
+            Case 15 'Power Save - Standby
+                result = "Power Save - Standby"
+            Case 16 'Power Cycle
+                result = "Power Cycle"
+            Case 17 'Power Save - Warning
+                result = "Power Save - Warning"
+        End Select
+        Return result
+    End Function
+
+    Public Shared Function ConfigManagerErrorCode(Value As Integer) As String
+        Dim result As String = ""
+        Select Case Value
+            Case 0 'Device is working properly.
+                result = "Device is working properly"
+            Case 1 'Device is not configured correctly.
+                result = "Device is not configured correctly"
+            Case 2 'Windows cannot load the driver for this device.
+                result = "Windows cannot load the driver for this device"
+            Case 3 'Driver for this device might be corrupted, or the system may be low on memory or other resources.
+                result = "Driver for this device might be corrupted, or the system may be low on memory or other resources"
+            Case 4 'Device is not working properly. One of its drivers or the registry might be corrupted.
+                result = "Device is not working properly. One of its drivers or the registry might be corrupted"
+            Case 5 'Driver for the device requires a resource that Windows cannot manage.
+                result = "Driver for the device requires a resource that Windows cannot manage"
+            Case 6 'Boot configuration for the device conflicts with other devices.
+                result = "Boot configuration for the device conflicts with other devices"
+            Case 7 'Cannot filter.
+                result = "Cannot filter"
+            Case 8 'Driver loader for the device is missing.
+                result = "Driver loader for the device is missing"
+            Case 9 'Device is not working properly. The controlling firmware is incorrectly reporting the resources for the device.
+                result = "Device is not working properly. The controlling firmware is incorrectly reporting the resources for the device"
+            Case 10 'Device cannot start.
+                result = "Device cannot start"
+            Case 11 'Device failed.
+                result = "Device failed"
+            Case 12 'Device cannot find enough free resources to use.
+                result = "Device cannot find enough free resources to use"
+            Case 13 'Windows cannot verify the device's resources.
+                result = "Windows cannot verify the device's resources"
+            Case 14 'Device cannot work properly until the computer is restarted.
+                result = "Device cannot work properly until the computer is restarted"
+            Case 15 'Device is not working properly due to a possible re-enumeration problem.
+                result = "Device is not working properly due to a possible re-enumeration problem"
+            Case 16 'Windows cannot identify all of the resources that the device uses.
+                result = "Windows cannot identify all of the resources that the device uses"
+            Case 17 'Device is requesting an unknown resource type.
+                result = "Device is requesting an unknown resource type"
+            Case 18 'Device drivers must be reinstalled.
+                result = "Device drivers must be reinstalled"
+            Case 19 'Failure using the VxD loader.
+                result = "Failure using the VxD loader"
+            Case 20 'Registry might be corrupted.
+                result = "Registry might be corrupted"
+            Case 21 'System failure. If changing the device driver is ineffective, see the hardware documentation. Windows is removing the device.
+                result = "System failure. If changing the device driver is ineffective, see the hardware documentation. Windows is removing the device"
+            Case 22 'Device is disabled.
+                result = "Device is disabled"
+            Case 23 'System failure. If changing the device driver is ineffective, see the hardware documentation.
+                result = "System failure. If changing the device driver is ineffective, see the hardware documentation"
+            Case 24 'Device is not present, not working properly, or does not have all of its drivers installed.
+                result = "Device is not present, not working properly, or does not have all of its drivers installed"
+            Case 25 'Windows is still setting up the device.
+                result = "Windows is still setting up the device"
+            Case 26 'Windows is still setting up the device.
+                result = "Windows is still setting up the device"
+            Case 27 'Device does not have valid log configuration.
+                result = "Device does not have valid log configuration"
+            Case 28 'Device drivers are not installed.
+                result = "Device drivers are not installed"
+            Case 29 'Device is disabled. The device firmware did not provide the required resources.
+                result = "Device is disabled. The device firmware did not provide the required resources"
+            Case 30 'Device is using an IRQ resource that another device is using.
+                result = "Device is using an IRQ resource that another device is using"
+            Case 31 'Device is not working properly. Windows cannot load the required device drivers.
+                result = "Device is not working properly. Windows cannot load the required device drivers"
+        End Select
+        Return result
+    End Function
+
+    Public Shared Function DisplayType(Value As Integer) As String
+        Dim result As String = ""
+        Select Case Value
+            Case 0 'Unknown
+                result = "Unknown"
+            Case 1 'Other
+                result = "Other"
+            Case 2 'Multiscan Color
+                result = "Multiscan Color"
+            Case 3 'Multiscan Monochrome
+                result = "Multiscan Monochrome"
+            Case 4 'Fixed Frequency Color
+                result = "Fixed Frequency Color"
+            Case 5 'Fixed Frequency Monochrome
+                result = "Fixed Frequency Monochrome"
+        End Select
+        Return result
+    End Function
+
+    Public Shared Function PowerManagementCapabilities(Value As Integer) As String
+        Dim result As String = ""
+        Select Case Value
+            Case 0 'Unknown
+                result = "Unknown"
+            Case 1 'Not Supported
+                result = "Not Supported"
+            Case 2 'Disabled
+                result = "Disabled"
+            Case 3 'Enabled
+                result = "Enabled"
+            Case 4 'Power Saving Modes Entered Automatically
+                result = "Power Saving Modes Entered Automatically"
+            Case 5 'Power State Settable
+                result = "Power State Settable"
+            Case 6 'Power Cycling Supported
+                result = "Power Cycling Supported"
+            Case 7 'Timed Power-On Supported
+                result = "Timed Power-On Supported"
+        End Select
+        Return result
+    End Function
+
+    Public Shared Function StatusInfo(Value As Integer) As String
+        Dim result As String = ""
+        Select Case Value
+            Case 1 'Other
+                result = "Other"
+            Case 2 'Unknown
+                result = "Unknown"
+            Case 3 'Enabled
+                result = "Enabled"
+            Case 4 'Disabled
+                result = "Disabled"
+            Case 5 'Not Applicable
+                result = "Not Applicable"
+        End Select
+        Return result
+    End Function
+
+End Class

@@ -1,0 +1,53 @@
+Imports SysAdmin.ActiveDirectory
+Imports SysAdmin.Extended
+Imports SysAdmin.Extended.Reports
+
+Public Class GlobalSecurityGroupsReport
+    Implements IReport
+
+    Dim _ResultDescription As String
+    Dim _Status As ReportStatuses = ReportStatuses.Ready
+    Public Function Results(ByVal DomainName As String, ByVal Param As System.Collections.Generic.List(Of SysAdmin.Extended.ReportParams)) As System.Collections.IList Implements SysAdmin.Extended.IReport.Results
+        Dim lstG As New List(Of GroupItem)
+        lstG = ADT(Of GroupItem).List(DomainName, "(&(objectCategory=group)(groupType:1.2.840.113556.1.4.803:=2147483650))", "CN", "group")
+
+        _ResultDescription = String.Concat(Me.Description, " ", DomainName)
+
+        _Status = ReportStatuses.Completed
+
+        Return lstG
+    End Function
+    Public ReadOnly Property Description() As String Implements SysAdmin.Extended.IReport.Description
+        Get
+            Return My.Resources.Reports.GlobalSecurityGroupsReportDescription
+        End Get
+    End Property
+    Public ReadOnly Property Name() As String Implements SysAdmin.Extended.IReport.Name
+        Get
+            Return My.Resources.Reports.GlobalSecurityGroupsReportName
+        End Get
+    End Property
+    Public ReadOnly Property Template() As String Implements SysAdmin.Extended.IReport.Template
+        Get
+            Return "GroupsReport.rdlc"
+        End Get
+    End Property
+
+    Public Function Params() As System.Collections.Generic.List(Of SysAdmin.Extended.ReportParams) Implements SysAdmin.Extended.IReport.Params
+        Return Nothing
+    End Function
+
+    Public Function ResultDescription() As String Implements SysAdmin.Extended.IReport.ResultDescription
+        Return _ResultDescription
+    End Function
+
+    Public Function Status() As SysAdmin.Extended.Reports.ReportStatuses Implements SysAdmin.Extended.IReport.Status
+        Return _Status
+    End Function
+
+    Public ReadOnly Property Type() As SysAdmin.Extended.Reports.ReportTypes Implements SysAdmin.Extended.IReport.Type
+        Get
+            Return SysAdmin.Extended.Reports.ReportTypes.GroupsReports
+        End Get
+    End Property
+End Class

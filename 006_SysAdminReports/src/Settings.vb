@@ -1,0 +1,3 @@
+Public Class Settings
+    Public Shared ShowReportDate As Boolean = True
+End Class

@@ -1,0 +1,90 @@
+Imports SysAdmin.ActiveDirectory
+Imports SysAdmin.Extended
+Imports SysAdmin.Extended.Reports
+Imports SysAdmin.WMI
+''' <summary>
+''' Lists every computer in the domain. It runs the same query as ComputersManagersReport and
+''' differs only in its resource strings and template.
+''' </summary>
+Public Class ComputersOperatingSystemsReport
+    Implements SysAdmin.Extended.IReport
+
+
+    Private _ResultDescription As String
+
+    Private _Status As SysAdmin.Extended.Reports.ReportStatuses = ReportStatuses.Draft
+
+
+    Public Function Results(ByVal DomainName As String, ByVal Param As System.Collections.Generic.List(Of SysAdmin.Extended.ReportParams)) As System.Collections.IList Implements SysAdmin.Extended.IReport.Results
+        Dim Computers As New Generic.List(Of ComputerItem)
+        Computers = ADT(Of ComputerItem).List(DomainName, "(objectCategory=computer)", "CN", "computer")
+        _ResultDescription = Description & " " & DomainName
+        ' Ready is set before the licence check, so a trimmed list is still reported Ready.
+        _Status = Reports.ReportStatuses.Ready
+        Dim ext As New SysAdmin.Extended.Extension
+        ' Without a valid licence only the first five computers are kept, in query order.
+        ' Shorter lists pass through unchanged.
+        If Not ext.IsValid Then
+            Computers = (From r In Computers Take 5).ToList
+        End If
+
+
+        Return Computers
+    End Function
+
+    ReadOnly Property Description() As String Implements SysAdmin.Extended.IReport.Description
+        Get
+            Return My.Resources.Reports.OperatingSystemsReportDescription
+        End Get
+    End Property
+
+    ReadOnly Property Name() As String Implements SysAdmin.Extended.IReport.Name
+        Get
+            Return My.Resources.Reports.OperatingSystemsReportName
+        End Get
+    End Property
+
+    ReadOnly Property Template() As String Implements SysAdmin.Extended.IReport.Template
+        Get
+            Return "ComputersOperatingSystemsReport.rdlc"
+        End Get
+    End Property
+
+    ReadOnly Property Type() As SysAdmin.Extended.Reports.ReportTypes Implements SysAdmin.Extended.IReport.Type
+        Get
+            Return ReportTypes.Computers
+        End Get
+    End Property
+
+    Public Function Params() As System.Collections.Generic.List(Of SysAdmin.Extended.ReportParams) Implements SysAdmin.Extended.IReport.Params
+        ' No parameters are requested, so callers get Nothing rather than an empty list.
+        Return Nothing
+    End Function
+
+    Public Function ResultDescription() As String Implements SysAdmin.Extended.IReport.ResultDescription
+        Return _ResultDescription
+    End Function
+
+    Public Function Status() As SysAdmin.Extended.Reports.ReportStatuses Implements SysAdmin.Extended.IReport.Status
+        Return _Status
+    End Function
+End Class
+
+''' <summary>
+''' Describes one installed program. InstallDate is kept as text and is never parsed into a
+''' date.
+''' </summary>
+Public Class SoftwareListItem
+
+    Public Property Name As String
+
+
+    Public Property Version As String
+
+
+    Public Property Publisher As String
+
+
+    Public Property InstallDate As String
+
+End Class

@@ -1,0 +1,76 @@
+Imports System.IO
+Imports System.Management
+
+''' <summary>
+''' Scans one computer and saves each category under its own name for that domain and computer.
+''' </summary>
+Public Class Inventory2
+    Private _ComputerName As String
+    Private _DomainName As String
+    Private _Path As String
+
+    Public Sub New(ByVal DomainName As String, ByVal ComputerName As String)
+        _DomainName = DomainName
+        _ComputerName = ComputerName
+    End Sub
+
+    Public Sub New(ByVal DomainName As String, ByVal ComputerName As String, ByVal Path As String)
+        _DomainName = DomainName
+        _ComputerName = ComputerName
+        _Path = Path
+    End Sub
+
+    ''' <summary>
+    ''' Each category string is both the key passed to Hardware.Properties and the name it is saved
+    ''' under. Categories are queried and saved one at a time, in this order.
+    ''' </summary>
+    Public Sub Hardware()
+        Dim h As New Hardware(_DomainName, _ComputerName)
+
+        Hardware2(h, "cdrom")
+        Hardware2(h, "monitor")
+        Hardware2(h, "diskdrives")
+        Hardware2(h, "ide")
+        Hardware2(h, "keyboard")
+        Hardware2(h, "memory")
+        Hardware2(h, "motherboard")
+        Hardware2(h, "networkadapter")
+        Hardware2(h, "operatingsystem")
+        Hardware2(h, "bios")
+        Hardware2(h, "pointing")
+        Hardware2(h, "processor")
+        Hardware2(h, "sounds")
+        Hardware2(h, "usb")
+        Hardware2(h, "video")
+        Hardware2(h, "printer")
+    End Sub
+
+    Private Sub Hardware2(ByVal hard As Hardware, ByVal PropertyName As String)
+        Dim listprop As New List(Of List(Of HardwareListItem))
+
+        listprop = hard.Properties(PropertyName)
+
+        ' An empty category is not saved, so anything stored earlier under that name is left as it
+        ' was.
+        If listprop.Count > 0 Then
+            Dim db As New InventoryDB(Of List(Of List(Of HardwareListItem)))
+
+            db.Init(_DomainName, _ComputerName, PropertyName)
+            db.Save(listprop)
+        End If
+    End Sub
+
+    Public Sub Software()
+        Dim s As New Software
+        Dim Result As New List(Of SoftwareListItem)
+
+        Result = s.ListWMI(_DomainName, _ComputerName)
+
+        ' Nothing is saved when WMI returns no software, which keeps any earlier result.
+        If Result.Count > 0 Then
+            Dim db As New InventoryDB(Of List(Of SoftwareListItem))
+            db.Init(_DomainName, _ComputerName, "software")
+            db.Save(Result)
+        End If
+    End Sub
+End Class

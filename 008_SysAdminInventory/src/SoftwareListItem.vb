@@ -1,0 +1,9 @@
+Public Class SoftwareListItem
+    Property Name As String
+    Property Version As String
+    Property Publisher As String
+    ''' <summary>
+    ''' Display text: List leaves it empty, and ListWMI fills it with a culture short date.
+    ''' </summary>
+    Property InstallDate As String
+End Class

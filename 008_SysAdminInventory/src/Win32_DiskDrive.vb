@@ -1,0 +1,222 @@
+''' <summary>
+''' Shared lookups for Win32_DiskDrive codes. The tables match those in Win32_CDROMDrive,
+''' Win32_DesktopMonitor and Win32_IDEController, so edits must be copied there to keep the
+''' texts the same.
+''' </summary>
+Public Class Win32_DiskDrive
+    ''' <summary>
+    ''' The table covers 1 to 17, so 0 and higher values return "".
+    ''' </summary>
+    Public Shared Function Availability(Value As Integer) As String
+        Dim tmp As String = ""
+        Select Case Value
+            Case 1
+                tmp = "Other"
+            Case 2
+                tmp = "Unknown"
+            Case 3
+                tmp = "Running or Full Power"
+            Case 4
+                tmp = "Warning"
+            Case 5
+                tmp = "In Test"
+            Case 6
+                tmp = "Not Applicable"
+            Case 7
+                tmp = "Power Off"
+            Case 8
+                tmp = "Off Line"
+            Case 9
+                tmp = "Off Duty"
+            Case 10
+                tmp = "Degraded"
+            Case 11
+                tmp = "Not Installed"
+            Case 12
+                tmp = "Install Error"
+            Case 13
+                tmp = "Power Save - Unknown"
+            Case 14
+                tmp = "Power Save - Low Power Mode"
+            Case 15
+                tmp = "Power Save - Standby"
+            Case 16
+                tmp = "Power Cycle"
+            Case 17
+                tmp = "Power Save - Warning"
+        End Select
+        Return tmp
+    End Function
+    ''' <summary>
+    ''' Returns one line per semicolon-separated code, with CR LF between lines and none after
+    ''' the last. For example, "2;3;4" gives three lines: Sequential Access, Random Access and
+    ''' Supports Writing.
+    ''' </summary>
+    Public Shared Function Capabilities(Value As String) As String
+        Dim tmp As String = ""
+        ' A null Value throws NullReferenceException here. An empty string splits into a
+        ' single empty piece.
+        Dim Value2 As String() = Value.Split(";")
+        Dim out As String
+        For i As Integer = 0 To Value2.Length - 1
+            ' Cleared on each pass, so a code outside 0 to 12 leaves an empty line rather than
+            ' the previous code's text. For example, "3;99" gives "Random Access", then CR LF
+            ' and nothing after it.
+            out = ""
+            ' Any piece that is not a whole number makes Convert.ToInt32 throw FormatException
+            ' and ends the whole call. This includes the empty piece from "" or a trailing
+            ' ';'. A value beyond Int32 throws OverflowException.
+            Select Case Convert.ToInt32(Value2(i))
+                Case 0
+                    out = "Unknown"
+                Case 1
+                    out = "Other"
+                Case 2
+                    out = "Sequential Access"
+                Case 3
+                    out = "Random Access"
+                Case 4
+                    out = "Supports Writing"
+                Case 5
+                    out = "Encryption"
+                Case 6
+                    out = "Compression"
+                Case 7
+                    out = "Supports Removable Media"
+                Case 8
+                    out = "Manual Cleaning"
+                Case 9
+                    out = "Automatic Cleaning"
+                Case 10
+                    out = "SMART Notification"
+                Case 11
+                    out = "Supports Dual-Sided Media"
+                Case 12
+                    out = "Ejection Prior to Drive Dismount Not Required"
+            End Select
+            If i = Value2.Length - 1 Then
+                tmp = tmp & out
+            Else
+                tmp = tmp & out & vbCrLf
+            End If
+        Next
+        Return tmp
+    End Function
+    ''' <summary>
+    ''' Returns "" outside 0 to 31. Codes 25 and 26 share one text.
+    ''' </summary>
+    Public Shared Function ConfigManagerErrorCode(Value As Integer) As String
+        Dim tmp As String = ""
+        Select Case Value
+            Case 0
+                tmp = "Device is working properly"
+            Case 1
+                tmp = "Device is not configured correctly"
+            Case 2
+                tmp = "Windows cannot load the driver for this device"
+            Case 3
+                tmp = "Driver for this device might be corrupted, or the system may be low on memory or other resources"
+            Case 4
+                tmp = "Device is not working properly. One of its drivers or the registry might be corrupted"
+            Case 5
+                tmp = "Driver for the device requires a resource that Windows cannot manage"
+            Case 6
+                tmp = "Boot configuration for the device conflicts with other devices"
+            Case 7
+                tmp = "Cannot filter"
+            Case 8
+                tmp = "Driver loader for the device is missing"
+            Case 9
+                tmp = "Device is not working properly. The controlling firmware is incorrectly reporting the resources for the device"
+            Case 10
+                tmp = "Device cannot start"
+            Case 11
+                tmp = "Device failed"
+            Case 12
+                tmp = "Device cannot find enough free resources to use"
+            Case 13
+                tmp = "Windows cannot verify the device's resources"
+            Case 14
+                tmp = "Device cannot work properly until the computer is restarted"
+            Case 15
+                tmp = "Device is not working properly due to a possible re-enumeration problem"
+            Case 16
+                tmp = "Windows cannot identify all of the resources that the device uses"
+            Case 17
+                tmp = "Device is requesting an unknown resource type"
+            Case 18
+                tmp = "Device drivers must be reinstalled"
+            Case 19
+                tmp = "Failure using the VxD loader"
+            Case 20
+                tmp = "Registry might be corrupted"
+            Case 21
+                tmp = "System failure. If changing the device driver is ineffective, see the hardware documentation. Windows is removing the device"
+            Case 22
+                tmp = "Device is disabled"
+            Case 23
+                tmp = "System failure. If changing the device driver is ineffective, see the hardware documentation"
+            Case 24
+                tmp = "Device is not present, not working properly, or does not have all of its drivers installed"
+            Case 25
+                tmp = "Windows is still setting up the device"
+            Case 26
+                tmp = "Windows is still setting up the device"
+            Case 27
+                tmp = "Device does not have valid log configuration"
+            Case 28
+                tmp = "Device drivers are not installed"
+            Case 29
+                tmp = "Device is disabled. The device firmware did not provide the required resources"
+            Case 30
+                tmp = "Device is using an IRQ resource that another device is using"
+            Case 31
+                tmp = "Device is not working properly. Windows cannot load the required device drivers"
+        End Select
+        Return tmp
+    End Function
+    ''' <summary>
+    ''' Handles one code per call and returns "" outside 0 to 7.
+    ''' </summary>
+    Public Shared Function PowerManagementCapabilities(Value As Integer) As String
+        Dim tmp As String = ""
+        Select Case Value
+            Case 0
+                tmp = "Unknown"
+            Case 1
+                tmp = "Not Supported"
+            Case 2
+                tmp = "Disabled"
+            Case 3
+                tmp = "Enabled"
+            Case 4
+                tmp = "Power Saving Modes Entered Automatically"
+            Case 5
+                tmp = "Power State Settable"
+            Case 6
+                tmp = "Power Cycling Supported"
+            Case 7
+                tmp = "Timed Power-On Supported"
+        End Select
+        Return tmp
+    End Function
+    ''' <summary>
+    ''' The table starts at 1, so 0 returns "", as do values above 5.
+    ''' </summary>
+    Public Shared Function StatusInfo(Value As Integer) As String
+        Dim tmp As String = ""
+        Select Case Value
+            Case 1
+                tmp = "Other"
+            Case 2
+                tmp = "Unknown"
+            Case 3
+                tmp = "Enabled"
+            Case 4
+                tmp = "Disabled"
+            Case 5
+                tmp = "Not Applicable"
+        End Select
+        Return tmp
+    End Function
+End Class
