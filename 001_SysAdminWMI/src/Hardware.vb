@@ -64,7 +64,7 @@ Public Class Hardware
             Dim QDC As QualifierDataCollection = WmiClass.Qualifiers
 
             For Each Drive As ManagementObject In WmiClass.GetInstances()
-                Dim Properties As New Hashtable
+                Dim Properties As New Hashtable(StringComparer.OrdinalIgnoreCase) ' WMI names ignore case: the label "BIOS Characteristics" reads BiosCharacteristics
 
                 For Each PD In Drive.Properties
                     Properties.Add(PD.Name, Drive(PD.Name))
