@@ -1,0 +1,3 @@
+Public Interface ISettings
+    Property InventoryPath As String
+End Interface
