@@ -24,7 +24,7 @@ Public Class ConfigSettings
         Save("reports", GetType(Reports.Settings))
         Save("activedirectory", GetType(ActiveDirectory.Settings))
         Save("sysadmin", GetType(SysAdmin.Settings))
-        Save("inventory", GetType(Extended.ISettings))
+        Save("inventory", GetType(Extended.Settings))
     End Sub
 
     Private Sub Save(ByVal [name] As String, ByVal [t] As Type)
@@ -46,7 +46,7 @@ Public Class ConfigSettings
         Load("reports", GetType(Reports.Settings))
         Load("activedirectory", GetType(ActiveDirectory.Settings))
         Load("sysadmin", GetType(SysAdmin.Settings))
-        Load("inventory", GetType(Extended.ISettings))
+        Load("inventory", GetType(Extended.Settings))
     End Sub
 
     Private Sub Load(ByVal [name] As String, ByVal [t] As Type)
