@@ -10,6 +10,12 @@ Public Class Inventory
         End Get
     End Property
 
+    Public ReadOnly Property ComputerControl As IComputerControl
+        Get
+            Return Create("SysAdmin.Inventory.ComputerControl")
+        End Get
+    End Property
+
     Public ReadOnly Property InventoriesControl As IInventoriesControl
         Get
             Return Create("SysAdmin.Inventory.InventoriesControl")
