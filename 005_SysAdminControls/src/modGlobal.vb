@@ -12,7 +12,14 @@ Public Module modGlobal
     End Enum
 
     ''' <summary>The notification bar that the program shows; the program sets it at start.</summary>
-    Public Notification As NotificationControl
+    Public Property Notification As NotificationControl
+        Get
+            Return _Notification
+        End Get
+        Set(ByVal value As NotificationControl)
+            _Notification = value
+        End Set
+    End Property
 
     ''' <summary>The program's new-object screen; the program sets it at start.</summary>
     Public NewObject As INewObjectControl
@@ -20,8 +27,11 @@ Public Module modGlobal
     ''' <summary>The domains that the program fills at start.</summary>
     Public Domains As New List(Of DomainListItem)
 
+    ' The WPF objects are kept As Object so that the module also loads where WPF is missing (Mono):
+    ' Domains and ThemeType are used outside the screens too.
+    Private _Notification As Object
+    Private _Progress As Object
     Private _SelectedTheme As ThemeType = ThemeType.LightTheme
-    Private _Progress As ProgressBar
 
     ''' <summary>
     ''' Pack address of a theme's resource dictionary, e.g.
@@ -59,16 +69,19 @@ Public Module modGlobal
     ''' Shows the progress bar of a scan at the end of the panel (once) and returns its value, 0 to 100.
     ''' </summary>
     Public Function hfProgress(ByVal Panel As Panel) As Integer
-        If _Progress Is Nothing OrElse _Progress.Parent IsNot Panel Then
-            _Progress = New ProgressBar With {.Minimum = 0, .Maximum = 100, .Width = 150, .Height = 16, .Margin = New Thickness(10, 0, 0, 0)}
-            Panel.Children.Add(_Progress)
+        Dim bar As ProgressBar = _Progress
+        If bar Is Nothing OrElse bar.Parent IsNot Panel Then
+            bar = New ProgressBar With {.Minimum = 0, .Maximum = 100, .Width = 150, .Height = 16, .Margin = New Thickness(10, 0, 0, 0)}
+            Panel.Children.Add(bar)
+            _Progress = bar
         End If
-        Return CInt(_Progress.Value)
+        Return CInt(bar.Value)
     End Function
 
     ''' <summary>Sets the value of the scan's progress bar (0 to 100).</summary>
     Public Sub hfSetProgress(ByVal Value As Integer)
-        If _Progress IsNot Nothing Then _Progress.Value = Value
+        Dim bar As ProgressBar = _Progress
+        If bar IsNot Nothing Then bar.Value = Value
     End Sub
 
 End Module
