@@ -129,25 +129,24 @@ Partial Public Class ScanControl
                 'задаем текст статуса
                 lstComputers(i).Status = My.Resources.InventoryResource.ScanningLabel
                 Await TaskEx.Delay(10) 'патч для обхода открытого DOM объекта
-                ' All checks and scans use c(0) from GetComputerName, not the row's ComputerName.
-                bCheck = Await CheckConnection(c(0))
+                bCheck = Await CheckConnection(lstComputers(i).ComputerName)
 
                 If bCheck Then
                     ' Only a reachable machine with a WMI connection gets scanned, hardware first
                     ' and then software.
-                    reply = Await CheckGetWMIConnection(c(0))
+                    reply = Await CheckGetWMIConnection(lstComputers(i).ComputerName)
                     If reply Then
                         'задаем текст статуса
                         lstComputers(i).Status = My.Resources.InventoryResource.ScanningHardwareLabel
                         Await TaskEx.Delay(10)
 
                         ' The scans run on pool threads so the window keeps responding.
-                        Await TaskEx.Run(Sub() inventory.ScanHardware(c(0), _DomainName))
+                        Await TaskEx.Run(Sub() inventory.ScanHardware(_DomainName, lstComputers(i).ComputerName))
                         Await TaskEx.Delay(10) 'патч для обхода открытого DOM объекта
 
 
                         lstComputers(i).Status = My.Resources.InventoryResource.ScanningSoftwareLabel
-                        Await TaskEx.Run(Sub() inventory.ScanSoftware(c(0), _DomainName))
+                        Await TaskEx.Run(Sub() inventory.ScanSoftware(_DomainName, lstComputers(i).ComputerName))
                         Await TaskEx.Delay(10) 'патч для обхода открытого DOM объекта
 
                         lstComputers(i).Status = My.Resources.InventoryResource.ScanCompletedLabel
@@ -183,4 +182,18 @@ Partial Public Class ScanControl
         Next
 
     End Sub
+
+    ''' <summary>
+    ''' True when the computer's name (computer.domain) resolves to an address.
+    ''' </summary>
+    Private Function CheckConnection(ByVal ComputerName As String) As Task(Of Boolean)
+        Return TaskEx.Run(Function() Not IsNothing(New Computers().CheckStatus(ComputerName & "." & _DomainName)))
+    End Function
+
+    ''' <summary>
+    ''' True when WMI on the computer (computer.domain, as the scans reach it) accepts a connection.
+    ''' </summary>
+    Private Function CheckGetWMIConnection(ByVal ComputerName As String) As Task(Of Boolean)
+        Return TaskEx.Run(Function() New SysAdmin.WMI.WMI().CheckWMIConnect(ComputerName & "." & _DomainName))
+    End Function
 End Class
