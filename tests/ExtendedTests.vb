@@ -21,7 +21,7 @@ Public Class ExtendedTests
         Dim aside As String = dll & ".aside"
         If File.Exists(dll) Then File.Move(dll, aside)
         Try
-            Assert.False(New Extension().IsInstalled)
+            Assert.False(New Extended.Extension().IsInstalled)
             Assert.Empty(New Extended.Reports().GetList("corp.local", Extended.Reports.ReportTypes.Computers))
         Finally
             If File.Exists(aside) Then File.Move(aside, dll)
@@ -30,7 +30,7 @@ Public Class ExtendedTests
 
     <Fact>
     Public Sub ExtensionIsNotValidWithoutALicence()
-        Assert.False(New Extension().IsValid)
+        Assert.False(New Extended.Extension().IsValid)
     End Sub
 
 End Class

@@ -16,7 +16,7 @@ Public Class ComputersLastLogonReport
         Dim Computers As New Generic.List(Of ComputerItem)
         Computers = ADT(Of ComputerItem).List(DomainName, "(objectCategory=computer)", "CN", "computer")
         _ResultDescription = Description & " " & DomainName
-        _Status = Reports.ReportStatuses.Ready
+        _Status = ReportStatuses.Ready
         Dim ext As New SysAdmin.Extended.Extension
         ' Without a valid licence only the first five computers are returned, in query order.
         If Not ext.IsValid Then

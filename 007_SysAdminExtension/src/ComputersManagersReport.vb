@@ -20,7 +20,7 @@ Public Class ComputersManagersReport
         _ResultDescription = Description & " " & DomainName
         ' Status becomes Ready before the licence check, so a list cut to five still reports
         ' Ready.
-        _Status = Reports.ReportStatuses.Ready
+        _Status = ReportStatuses.Ready
         Dim ext As New SysAdmin.Extended.Extension
         ' Without a valid licence only the first five computers are returned, in query order.
         ' A list of five or fewer is returned unchanged.

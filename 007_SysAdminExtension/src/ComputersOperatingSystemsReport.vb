@@ -20,7 +20,7 @@ Public Class ComputersOperatingSystemsReport
         Computers = ADT(Of ComputerItem).List(DomainName, "(objectCategory=computer)", "CN", "computer")
         _ResultDescription = Description & " " & DomainName
         ' Ready is set before the licence check, so a trimmed list is still reported Ready.
-        _Status = Reports.ReportStatuses.Ready
+        _Status = ReportStatuses.Ready
         Dim ext As New SysAdmin.Extended.Extension
         ' Without a valid licence only the first five computers are kept, in query order.
         ' Shorter lists pass through unchanged.

@@ -17,7 +17,7 @@ Public Class GroupsCreationReport
         Groups = ADT(Of GroupItem).List(DomainName, "(objectCategory=group)", "CN", "group")
         _ResultDescription = Description & " " & DomainName
         ' Ready is set before the licence check, so a trimmed list still reports Ready.
-        _Status = Reports.ReportStatuses.Ready
+        _Status = ReportStatuses.Ready
         Dim ext As New SysAdmin.Extended.Extension
         ' Without a valid licence only the first five groups are kept, in query order. Five or
         ' fewer come back unchanged.

@@ -20,7 +20,7 @@ Public Class HardwareInventoryComputersReport
         _ResultDescription = Description & " " & ComputerName
         ' Ready is set before loading. Any exception switches it to DoesntReady, and the rows
         ' added before the failure are still returned.
-        _Status = Reports.ReportStatuses.Ready
+        _Status = ReportStatuses.Ready
         Try
             Dim wmiConnection As New SysAdmin.WMI.WMI
 
@@ -47,7 +47,7 @@ Public Class HardwareInventoryComputersReport
             al.AddRange(ToFullList(GetList(DomainName, ComputerName.Replace("." & DomainName, ""), "printer"), "Printers"))
 
         Catch
-            _Status = Reports.ReportStatuses.DoesntReady
+            _Status = ReportStatuses.DoesntReady
         End Try
         Return al
     End Function

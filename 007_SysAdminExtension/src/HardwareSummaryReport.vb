@@ -19,7 +19,7 @@ Public Class HardwareSummaryReport
         ' called.
         _DomainName = DomainName
         _ResultDescription = Description & " " & DomainName
-        _Status = Reports.ReportStatuses.Ready
+        _Status = ReportStatuses.Ready
         Dim inv As New SysAdmin.Inventory.Inventory
         Dim _listOfComputers As New Generic.List(Of String)
         ' The computers come from the inventory store through ListComputers, not from a directory
