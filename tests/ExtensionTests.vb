@@ -23,7 +23,7 @@ Public Class ExtensionTests
         Extended.Settings.InventoryPath = _root
         Dim ldif As New StringBuilder("version: 1" & vbLf & vbLf & "dn: DC=ext,DC=test" & vbLf & "objectClass: domainDNS" & vbLf & vbLf)
         For Each n In {7, 3, 1, 6, 2, 5, 4}
-            Entry(ldif, "PC" & n, "computer", "Computer", "whenCreated: 2020010" & n & "120000.0Z", "lastLogonTimestamp: 13200000000000000" & n,
+            Entry(ldif, "PC" & n, "computer", "Computer", "whenCreated: 2020010" & n & "120000.0Z", "lastLogonTimestamp: " & New Date(2021, 6, n, 10, 0, 0, DateTimeKind.Utc).ToFileTimeUtc(),
                   If(n = 2, "mail: pc2@ext.test", "operatingSystem: Windows 10"))
             Entry(ldif, "User" & n, "user", "Person", "whenCreated: 2021010" & n & "120000.0Z", If(n = 1, "mail: user1@ext.test", "scriptPath: logon.cmd"))
         Next
@@ -72,7 +72,7 @@ Public Class ExtensionTests
         Next
         Dim pc1 = CType(Run(New Extension.ComputersCreationReport)(0), Extension.ComputerItem)
         Assert.Equal(New Date(2020, 1, 1, 12, 0, 0), pc1.Created)
-        Assert.Equal(132000000000000001L, CType(Run(New Extension.ComputersLastLogonReport)(0), Extension.ComputerItem).LastLogon)
+        Assert.Equal(New Date(2021, 6, 1, 10, 0, 0, DateTimeKind.Utc).ToLocalTime(), CType(Run(New Extension.ComputersLastLogonReport)(0), Extension.ComputerItem).LastLogon)
 
         Dim groups = Run(New Extension.GroupsCreationReport)
         Assert.Equal({"Admins", "Sales", "Staff"}, Names(groups))

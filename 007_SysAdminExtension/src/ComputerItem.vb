@@ -27,10 +27,19 @@ Public Class ComputerItem
     Public Property DNS As String
     <ADAttribute("whenCreated")>
     Public Property Created As DateTime
+    Private _LastLogon As Date?
     ''' <summary>
-    ''' The replicated last logon time as the directory holds it: a Windows file time (100 ns
-    ''' ticks since 1601, UTC), 0 when the computer never logged on.
+    ''' The directory gives the replicated last logon as a Windows file time (Long). Like
+    ''' HardwareListItem.Value, the setter converts what it is given, so it reads back as the local
+    ''' date and time, or Nothing when the computer never logged on.
     ''' </summary>
     <ADAttribute("lastLogonTimestamp")>
-    Public Property LastLogon As Long
+    Public Property LastLogon As Object
+        Get
+            Return _LastLogon
+        End Get
+        Set(value As Object)
+            _LastLogon = If(value Is Nothing OrElse CLng(value) = 0, CType(Nothing, Date?), Date.FromFileTime(CLng(value)))
+        End Set
+    End Property
 End Class
