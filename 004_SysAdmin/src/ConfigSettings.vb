@@ -85,7 +85,7 @@ Public Class ConfigSettings
                 ElseIf (type = "System.Int32") Then
                     f.SetValue(Nothing, Convert.ToInt32(value))
                 ElseIf (type = "SysAdmin.Controls.modGlobal+ThemeType") Then
-                    If (value = "Light") Then
+                    If (value = "LightTheme") Then
                         f.SetValue(Nothing, Controls.modGlobal.ThemeType.LightTheme)
                     Else
                         f.SetValue(Nothing, Controls.modGlobal.ThemeType.DarkTheme)

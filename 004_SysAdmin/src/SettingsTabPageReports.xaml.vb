@@ -1,0 +1,7 @@
+Public Class SettingsTabPageReports
+
+    Private Sub SettingsTabPageReports_Loaded(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
+        chkShowReportDate.IsChecked = Reports.Settings.ShowReportDate
+    End Sub
+
+End Class
