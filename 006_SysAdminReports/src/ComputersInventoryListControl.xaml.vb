@@ -5,6 +5,14 @@ Partial Public Class ComputersInventoryListControl
     Implements IParameterControl
 
     Private _DomainName As String
+    Public Property Text As String Implements IParameterControl.Text
+        Get
+            Return ComboBox1.Text
+        End Get
+        Set(ByVal value As String)
+            ComboBox1.Text = value
+        End Set
+    End Property
     Public Function Value() As Object Implements IParameterControl.Value
         Return ComboBox1.SelectedValue + "." + _DomainName
     End Function

@@ -1,4 +1,5 @@
 Public Interface IParameterControl
     Sub View(DomainName As String)
     Function Value() As Object
+    Property Text As String
 End Interface

@@ -27,12 +27,16 @@ Public Partial Class ReportPreviewControl
                 ltb.Tag = rp.Name
                 fp.Children.Add(ltb)
                 Select Case rp.Type
-                    Case Extended.ReportParams.ParamTypes.Computers
+                    Case Extended.ReportParams.ParamTypes.Computers, Extended.ReportParams.ParamTypes.Text
                         Dim cl As New ComputersListControl
                         cl.View(_mItem.DomainName)
                         fp.Children.Add(cl)
                     Case Extended.ReportParams.ParamTypes.ComputersInventoryItems
                         Dim cl As New ComputersInventoryListControl
+                        cl.View(_mItem.DomainName)
+                        fp.Children.Add(cl)
+                    Case Extended.ReportParams.ParamTypes.InventoryTypes
+                        Dim cl As New ComputersInventoryTypesListControl
                         cl.View(_mItem.DomainName)
                         fp.Children.Add(cl)
                 End Select
@@ -57,6 +61,7 @@ Public Partial Class ReportPreviewControl
             Dim rprtSrc As New ReportDataSource
             rprtSrc.Name = "DataSet1"
             rprtSrc.Value = ComputerList
+            ReportViewer1.LocalReport.DataSources.Clear()
             ReportViewer1.LocalReport.DataSources.Add(rprtSrc)
             ReportViewer1.LocalReport.ReportPath = "Templates\" & Template
             ReportViewer1.LocalReport.SetParameters(New ReportParameter("ReportName", Name))

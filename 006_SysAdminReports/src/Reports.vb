@@ -36,10 +36,15 @@ Public Class Reports
         Dim upd As New SysAdmin.Extended.Extension
         If upd.IsInstalled Then
             If (Not upd.IsValid) Then
-                SysAdmin.Controls.modGlobal.Notification.Show(My.Resources.Resource.TrialMessage, SysAdmin.Controls.NotificationControl.Statuses.Warning)
+                ShowTrialMessage()
             End If
         End If
 
         Return lstR
     End Function
+
+    ' Apart from GetList, so that GetList runs where the WPF notification bar cannot load (Mono).
+    Private Sub ShowTrialMessage()
+        SysAdmin.Controls.modGlobal.Notification.Show(My.Resources.Resource.TrialMessage, SysAdmin.Controls.NotificationControl.Statuses.Warning)
+    End Sub
 End Class

@@ -42,7 +42,7 @@ Public Class ReportsControl
     End Sub
 
     Private Sub List()
-        Dim reportList As New Extended.Reports()
+        Dim reportList As New SysAdmin.Reports.Reports()
         lbDomainObjects.IsEnabled = True
         Dim type As Extended.Reports.ReportTypes
         Select Case NavigateControl1.SelectedItem.ToLower()
