@@ -9,14 +9,17 @@ Public Class InventoryTests
 
     Private ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "inventory" & Guid.NewGuid().ToString("N"))
     Private ReadOnly OldPath As String = Extended.Settings.InventoryPath
+    Private ReadOnly OldWmi As String = Environment.GetEnvironmentVariable("SYSADMIN_WMI_DATA")
 
     Public Sub New()
-        Directory.CreateDirectory(Root)
+        Directory.CreateDirectory(Path.Combine(Root, "wmi"))
         Extended.Settings.InventoryPath = Root
+        Environment.SetEnvironmentVariable("SYSADMIN_WMI_DATA", Path.Combine(Root, "wmi"))
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Extended.Settings.InventoryPath = OldPath
+        Environment.SetEnvironmentVariable("SYSADMIN_WMI_DATA", OldWmi)
         Directory.Delete(Root, True)
     End Sub
 
@@ -28,6 +31,47 @@ Public Class InventoryTests
         Dim db As New InventoryDB(Of List(Of List(Of HardwareListItem)))
         db.Init(domain, computer, category)
         db.Save(names.Select(Function(n) Device(n, "description")).ToList())
+    End Sub
+
+    Private Shared Function Stored(Of T As New)(category As String) As T
+        Dim db As New InventoryDB(Of T)
+        db.Init("corp", "PC1", category)
+        Return db.Load()
+    End Function
+
+    <Fact>
+    Public Sub ScanStoresEachCategoryWithDevicesLeavesAnEmptyOnesFileAndStoresSoftware()
+        Dim pc = <computer name="PC1">
+                     <class name="Win32_DiskDrive">
+                         <instance><property name="Caption">Disk A</property><property name="Availability" type="uint16">3</property></instance>
+                         <instance><property name="Caption">Disk B</property></instance>
+                     </class>
+                     <class name="Win32_OperatingSystem"><instance><property name="Caption">Windows 10</property><property name="OSType" type="uint16">18</property></instance></class>
+                     <class name="Win32_BIOS"><instance><property name="Caption">BIOS</property><property name="BiosCharacteristics" type="uint16[]"><value>7</value></property></instance></class>
+                     <class name="Win32_CDROMDrive"/>
+                     <class name="Win32_Product"><instance>
+                         <property name="Caption">Office</property><property name="Vendor">Contoso</property>
+                         <property name="Version">1.0</property><property name="InstallDate">20200131</property>
+                     </instance></class>
+                 </computer>
+        pc.Save(Path.Combine(Root, "wmi", "PC1.xml"))
+        SaveHardware("corp", "PC1", "cdrom", "Old drive")
+
+        Dim inv As New Inventory.Inventory
+        inv.ScanHardware("corp", "PC1")
+        inv.ScanSoftware("corp", "PC1")
+        inv.ScanHardware("corp", "PC9")
+
+        Dim disks = Stored(Of List(Of List(Of HardwareListItem)))("diskdrives")
+        Assert.Equal({"Disk A", "Disk B"}, disks.Select(Function(d) CStr(d(0).Value)))
+        Assert.Equal("Running or Full Power", disks(0).Single(Function(p) p.Name = "Availability").Value)
+        Assert.Equal("WINNT", Stored(Of List(Of List(Of HardwareListItem)))("operatingsystem").Single().Single(Function(p) p.Name = "OS Type").Value)
+        Assert.Contains(Stored(Of List(Of List(Of HardwareListItem)))("bios").Single(), Function(p) p.Name = "BIOS Characteristics")
+        Assert.Equal("Old drive", Stored(Of List(Of List(Of HardwareListItem)))("cdrom").Single()(0).Value)
+        Assert.False(File.Exists(Path.Combine(Root, "Inventory", "corp", "PC1", "usb.xml")))
+        Assert.False(Directory.Exists(Path.Combine(Root, "Inventory", "corp", "PC9")))
+        Dim sw = Stored(Of List(Of SoftwareListItem))("software").Single()
+        Assert.Equal({"Office", "Contoso", "1.0", New Date(2020, 1, 31).ToShortDateString()}, {sw.Name, sw.Publisher, sw.Version, sw.InstallDate})
     End Sub
 
     <Fact>

@@ -95,12 +95,12 @@ Public Class Hardware
             ' becomes one Hashtable, and this enumeration order is kept through to the
             ' returned lists.
             For Each InfoItem As Management.ManagementObject In key.GetInstances
-                Dim hsMap As New Hashtable
+                Dim hsMap As New Hashtable(StringComparer.OrdinalIgnoreCase)
                 For Each InfoSubItem As Object In InfoItem.Properties
                     ' Each property is stored under its exact WMI name, and a null value is
                     ' stored as Nothing. HardwareList later looks up rows by their label with
-                    ' the spaces removed. A label that differs from this key in spelling or
-                    ' case finds nothing, and its row is dropped.
+                    ' the spaces removed, ignoring case as WMI names do ("BIOS Characteristics"
+                    ' finds BiosCharacteristics). A label spelt otherwise finds nothing, and its row is dropped.
                     hsMap.Add(InfoSubItem.Name, InfoItem(InfoSubItem.Name))
                 Next
                 lstPropOut.Add(hsMap)

@@ -197,6 +197,7 @@ Public Class InventoryOverviewControl
         Return True
     End Function
     Private Function VerifyHardware() As Boolean
+        lstHardware = New List(Of HardwareVerifyListItem) ' each verify starts afresh, or a second one doubles the rows
         Dim hard As New Hardware(_DomainName, _ComputerName)
         Hardware2(hard, "cdrom")
         Hardware2(hard, "monitor")
