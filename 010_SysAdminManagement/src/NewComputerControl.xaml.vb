@@ -1,0 +1,37 @@
+''' <summary>
+''' The new computer's name, created in the container item.Path when NewObject raises Save.
+''' </summary>
+Public Class NewComputerControl
+
+    Private _item As ManagementListItem
+
+    Public Sub Show(ByVal item As ManagementListItem)
+        _item = item
+        AddHandler NewObject.Save, AddressOf Save
+    End Sub
+
+    Private Sub Save()
+        Dim name As String = txtName.Text.Trim
+        If name = "" Then
+            Notification.Show("Enter the computer name.", NotificationControl.Statuses.Warning)
+            Exit Sub
+        End If
+        Try
+            Dim path As String = AD.CreateObject(If(String.IsNullOrEmpty(_item.Path), "LDAP://" & _item.DomainName, _item.Path), name, "computer")
+            AD.InvokeSet(path, "sAMAccountName", name.ToUpper & "$")
+            ' A workstation account (4096) that needs no password yet (32).
+            AD.SetProperty(path, "userAccountControl", 4128)
+            NewObject.Close()
+        Catch ex As Exception
+            Notification.Show(ex.Message, NotificationControl.Statuses.Error)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' NewObjectControl drops this screen when it shows the next one, which must not save it again.
+    ''' </summary>
+    Private Sub Me_Unloaded() Handles Me.Unloaded
+        RemoveHandler NewObject.Save, AddressOf Save
+    End Sub
+
+End Class
