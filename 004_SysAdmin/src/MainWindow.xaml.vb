@@ -19,11 +19,13 @@ Public Class MainWindow
 
         Navigate.AddItem(My.Resources.Resource.HomeNavigate)
         Navigate.AddItem(My.Resources.Resource.ReportsNavigate)
-        Inventories = New Inventory().InventoriesControl
-        If Inventories IsNot Nothing Then
+        Try
+            ' the inventory part is a plug-in: without it the program has no inventory page
+            Inventories = New Inventory().InventoriesControl
             InventoryPage.Content = Inventories
             Navigate.AddItem(My.Resources.Resource.InventoryNavigate)
-        End If
+        Catch
+        End Try
         Navigate.AddItem(My.Resources.Resource.SettingsLabel)
         Navigate.SelectedItem = My.Resources.Resource.HomeNavigate
         ShowPage(HomePage)
