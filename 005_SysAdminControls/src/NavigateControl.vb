@@ -11,7 +11,7 @@ Public Class NavigateControl
     Public Property StyleName As String
 
     Private ReadOnly _Panel As New WrapPanel
-    Private _SelectedItem As String
+    Private _SelectedItem As String = ""
 
     Public Sub New()
         Content = _Panel
@@ -35,7 +35,7 @@ Public Class NavigateControl
 
     Public Sub Clear()
         _Panel.Children.Clear()
-        _SelectedItem = Nothing
+        _SelectedItem = ""
     End Sub
 
     Public Sub AddItem(ByVal Text As String)

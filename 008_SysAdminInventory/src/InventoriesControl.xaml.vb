@@ -41,6 +41,7 @@ Public Class InventoriesControl
             IsEnabled = True
             _Domain = Domains.Item(0).Name
             AsynchronousStart()
+            _bFirstShow = False
         Else
             IsEnabled = False
             Notification.Show(My.Resources.InventoryResource.DomainsNotFoundMessage, NotificationControl.Statuses.Errors)
