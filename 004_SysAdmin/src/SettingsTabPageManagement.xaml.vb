@@ -1,6 +1,6 @@
 Public Class SettingsTabPageManagement
 
-    Private Sub SettingsTabPageManagement_Loaded(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
+    Private Sub SettingsTabPageManagement_Loaded(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Initialized, Me.Loaded
         txtGeneralSearchSizeLimit.Text = ActiveDirectory.Settings.SearchSizeLimit
         txtManagementComputersPerfomanceMonitorTimerInterval.Text = Management.Settings.ComputersPerfomanceMonitorTimerInterval
         txtManagementCacheTimerInterval.Text = Management.Settings.ManagementCacheTimerInterval
