@@ -3,13 +3,6 @@ Imports System.Net
 Public Class Computers
 
     ''' <summary>
-    ''' The names (CN) of the domain's computer objects, in name order.
-    ''' </summary>
-    Public Function GetComputerName(ByVal DomainName As String) As String()
-        Return (From c In SysAdmin.ActiveDirectory.ADT(Of ComputersListItem).List(DomainName, "(&(objectClass=computer)(cn=*))", "CN", "computer") Select c.Name).ToArray()
-    End Function
-
-    ''' <summary>
     ''' Returns the first resolved address as text. Returns Nothing if resolution fails or yields no
     ''' address.
     ''' </summary>

@@ -116,10 +116,6 @@ Partial Public Class ScanControl
         For i As Integer = 0 To lstComputers.Count - 1
             If lstComputers(i).IsChecked = True Then
 
-                'список компьютеров для проверки
-                Dim computers As New Computers
-                Dim c() As String
-                c = computers.GetComputerName(_DomainName)
                 ' Adds five seconds for every checked computer before its checks start.
                 Await TaskEx.Delay(5000) 'патч для обхода открытого DOM объекта
 
