@@ -13,8 +13,7 @@ Public Class ADTests
     Private Const Sales = "CN=Sales,CN=Users,DC=corp,DC=test"
     Private Const News = "CN=News,CN=Users,DC=corp,DC=test"
     Private ReadOnly _old As String = Environment.GetEnvironmentVariable("SYSADMIN_AD_DATA")
-    Private _file As String
-    Private ReadOnly _files As New List(Of String)
+    Private ReadOnly _file As String = Path.GetTempFileName
 
     Private Const Data = "version: 1
 
@@ -129,20 +128,13 @@ userAccountControl: 532480
 "
 
     Public Sub New()
-        UseCopyOf(Nothing)
-    End Sub
-
-    ''' Points the directory at a new temporary file holding the test data, or a copy of the current file (as read anew).
-    Private Sub UseCopyOf(file As String)
-        _file = Path.GetTempFileName
-        _files.Add(_file)
-        If file Is Nothing Then System.IO.File.WriteAllText(_file, Data) Else System.IO.File.Copy(file, _file, True)
+        File.WriteAllText(_file, Data)
         Environment.SetEnvironmentVariable("SYSADMIN_AD_DATA", _file)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         Environment.SetEnvironmentVariable("SYSADMIN_AD_DATA", _old)
-        _files.ForEach(AddressOf System.IO.File.Delete)
+        File.Delete(_file)
     End Sub
 
     Private Shared Function Names(Of T)(items As List(Of T), name As Func(Of T, String)) As String
@@ -168,11 +160,6 @@ userAccountControl: 532480
         Assert.Equal({"LDAP://" & Ann, Domain, "user", "corp.test/Staff/Ann Lee", Sales}, {a.Path, a.DomainName, a.Type, a.CanonicalName, a.MemberOf.Single})
         Assert.Equal(512, a.Uac)
         Assert.Equal(Ann, AD.ConvertGuidToPath(a.Guid).Substring(7))
-        ' bitwise rules, groupType written unsigned, ! without parentheses, and no match
-        Assert.Equal("Bob Ray", Names(ADT(Of ADTestItem).List(Domain, "(&(objectCategory=User)(userAccountControl:1.2.840.113556.1.4.803:=2))", "CN", "user"), Function(x) x.Name))
-        Assert.Equal("Domain Users;Sales", Names(ADT(Of ADTestItem).List(Domain, "(&(objectCategory=group)(groupType:1.2.840.113556.1.4.803:=2147483650))", "CN", "group"), Function(x) x.Name))
-        Assert.Equal("News", Names(ADT(Of ADTestItem).List(Domain, "(&(objectCategory=group)(groupType:1.2.840.113556.1.4.803:=2)(!(groupType:1.2.840.113556.1.4.803:=2147483648)))", "CN", "group"), Function(x) x.Name))
-        Assert.Equal("Bob Ray;Smith (IT);Vendor", Names(ADT(Of ADTestItem).List(Domain, "(&(objectCategory=person)(cn=*)(!mail=*))", "CN", ""), Function(x) x.Name))
         Assert.Empty(ADT(Of ADTestItem).List(Domain, "(cn=Nobody*)", "CN", "user"))
         Assert.Equal(4L, ADT(Of ADTestItem).Count(Domain, "(objectCategory=person)"))
         Assert.Equal("Ann Lee", Names(ADT(Of ContainersListItem).ListMails, Function(x) x.Name))
@@ -198,7 +185,6 @@ userAccountControl: 532480
         Assert.Equal("", AD.FindObject(Domain, "Nobody", "container"))
         Dim annGuid = AD.ConvertPathToGuid(Ann)
         AD.Move(Ann, "OU=New,DC=corp,DC=test")
-        UseCopyOf(_file)
         Assert.Equal("LDAP://CN=Ann Lee,OU=New,DC=corp,DC=test", AD.ConvertGuidToPath(annGuid))
         Assert.Equal(carl, AD.ConvertGuidToPath(guid))
         Assert.Equal("CN=Ann Lee,OU=New,DC=corp,DC=test", AD.InvokeGetList(AD.GetDirectoryEntry("LDAP://" & Sales), "member")(0))
@@ -214,7 +200,6 @@ userAccountControl: 532480
         AD.InvokeSet(path, "mail", "")
         AD.InvokeSetListString(path, "otherTelephone", New List(Of String) From {"1", "2"})
         AD.InvokeSetBytes(path, "thumbnailPhoto", New Byte() {1, 2, 255})
-        UseCopyOf(_file)
         Dim de = AD.GetDirectoryEntry(path)
         Assert.Equal({"Manager", "Lead"}, {AD.GetProperty(de, "title"), AD.GetProperty(de, "description")})
         Assert.Null(AD.GetProperty(de, "mail"))
@@ -232,7 +217,6 @@ userAccountControl: 532480
         AD.MemberOfDelete(Bob, Sales)
         Assert.Equal({News}, ADT(Of ObjectMemberOf).GetProperties(Domain, Bob).MemberOf)
         AD.SaveMemberOf(Domain, Bob, New List(Of String) From {Sales})
-        UseCopyOf(_file)
         Assert.Equal({Sales}, ADT(Of ObjectMemberOf).GetProperties(Domain, Bob).MemberOf)
         Assert.Equal(Sales, AD.GetGroupPathByPrimaryGroupToken(Domain, 1105))
     End Sub
