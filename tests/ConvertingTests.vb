@@ -11,7 +11,14 @@ Public Class ConvertingTests
         Assert.Equal("0A FF", Converting.FromProperty(New Byte() {10, 255}, Converting.fromObj.Registry))
         Assert.Equal("a;b", Converting.FromProperty(New String() {"a", "b"}, Converting.fromObj.ActiveDirectory))
         Assert.Equal("<Not Set>", Converting.FromProperty(Nothing, Converting.fromObj.ActiveDirectory))
+        Assert.Equal("4294967303", Converting.FromLargeInteger(New LargeValue With {.HighPart = 1, .LowPart = 7}))
     End Sub
+
+    Private Class LargeValue
+        Implements ActiveDs.LargeInteger
+        Public Property HighPart As Integer Implements ActiveDs.LargeInteger.HighPart
+        Public Property LowPart As Integer Implements ActiveDs.LargeInteger.LowPart
+    End Class
 
     <Fact>
     Public Sub BytesSwitchesUnitAt1024()

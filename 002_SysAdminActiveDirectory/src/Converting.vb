@@ -44,7 +44,7 @@ Public Class Converting
         ret = "<Not Set>"
         Try
             li = obj
-            ret = Hex(li.HighPart) & Hex(li.LowPart)
+            ret = Hex(li.HighPart) & Hex(li.LowPart).PadLeft(8, "0"c)
             ret = Convert.ToInt64(ret, 16).ToString
         Catch
             ret = "???"
