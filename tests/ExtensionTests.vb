@@ -145,9 +145,12 @@ Public Class ExtensionTests
         Dim software = Run(New Extension.SoftwareVerifyReport, pc1).Cast(Of Extension.SoftwareVerifyListItem)
         Assert.Equal({"PC1 Editor 2.0 Deleted", "PC1 Player 4.0 Installed"},
                      software.Select(Function(s) String.Join(" ", s.ComputerName, s.Name, s.Version, s.Action)))
-        Dim verify = Run(New Extension.HardwareVerifyReport, pc1).Cast(Of Extension.HardwareVerifyListItem)
+        ' The report screen keeps one report object, so a second verify (PC2 is unchanged) starts afresh.
+        Dim verifyReport As New Extension.HardwareVerifyReport
+        Dim verify = Run(verifyReport, pc1).Cast(Of Extension.HardwareVerifyListItem)
         Assert.Equal({"PC1 memory DIMM B Deleted", "PC1 memory DIMM D Installed"},
                      verify.Select(Function(h) String.Join(" ", h.ComputerName, h.Type, h.Value, h.Action)))
+        Assert.Empty(Run(verifyReport, ComputerParam("ComputerName", "PC2." & Domain)))
     End Sub
 
     <Fact>

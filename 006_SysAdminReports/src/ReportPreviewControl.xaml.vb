@@ -150,9 +150,13 @@ Public Partial Class ReportPreviewControl
     End Sub
 
     Private Sub btnZoomIn_Click() Handles btnZoomIn.Click
+        ReportViewer1.ZoomMode = ZoomMode.Percent
+        ReportViewer1.ZoomPercent += 10
     End Sub
 
     Private Sub btnZoomOut_Click() Handles btnZoomOut.Click
+        ReportViewer1.ZoomMode = ZoomMode.Percent
+        ReportViewer1.ZoomPercent = Math.Max(ReportViewer1.ZoomPercent - 10, 10)
     End Sub
 
     Private Sub btnActualSize_Click() Handles btnActualSize.Click

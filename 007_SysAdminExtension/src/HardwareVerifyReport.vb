@@ -19,6 +19,7 @@ Public Class HardwareVerifyReport
         Dim _CompName As String = SysAdmin.Extended.Helper.GetValueFromParam("ComputerName", Param)
         _ResultDescription = String.Concat(Description, " ", _CompName)
         _Status = SysAdmin.Extended.Reports.ReportStatuses.OK
+        lstHardware = New List(Of HardwareVerifyListItem)
 
         Dim LstHardwares As IList
 
