@@ -75,6 +75,23 @@ Public Class InventoryTests
     End Sub
 
     <Fact>
+    Public Sub HardwareDecodesEachCodeOfAnArrayAndAnIdlePrinter()
+        Dim pc = <computer name="PC1">
+                     <class name="Win32_VideoController"><instance>
+                         <property name="Caption">Video</property>
+                         <property name="PowerManagementCapabilities" type="uint16[]"><value>2</value><value>3</value></property>
+                         <property name="AcceleratorCapabilities" type="uint16[]"><value>2</value><value>3</value></property>
+                     </instance></class>
+                     <class name="Win32_Printer"><instance><property name="Caption">Printer</property><property name="PrinterState" type="uint32">0</property></instance></class>
+                 </computer>
+        pc.Save(Path.Combine(Root, "wmi", "PC1.xml"))
+        Dim video = New Hardware("corp", "PC1").Properties("video").Single()
+        Assert.Equal("Disabled" & vbNewLine & "Enabled", video.Single(Function(p) p.Name = "Power Management Capabilities").Value)
+        Assert.Equal("Graphics Accelerator" & vbNewLine & "3-D Accelerator", video.Single(Function(p) p.Name = "Accelerator Capabilities").Value)
+        Assert.Equal("Idle", New Hardware("corp", "PC1").Properties("printer").Single().Single(Function(p) p.Name = "Printer State").Value)
+    End Sub
+
+    <Fact>
     Public Sub InventoryDBStoresUnderThePathOf009sSettingsAndLoadsItBack()
         Assert.Equal(Root, New Inventory.Settings().InventoryPath)
         Dim db As New InventoryDB(Of List(Of SoftwareListItem))

@@ -14,7 +14,7 @@ Public Class WMITests
         {"cdrom", "Win32_CDROMDrive", "AC"}, {"monitor", "Win32_DesktopMonitor", "A"}, {"diskdrives", "Win32_DiskDrive", "AC"},
         {"ide", "Win32_IDEController", "AC"}, {"keyboard", "Win32_Keyboard", "AC"}, {"motherboard", "Win32_MotherboardDevice", "AC"},
         {"networkadapter", "Win32_NetworkAdapter", "AC"}, {"pointing", "Win32_PointingDevice", "A"}, {"processor", "Win32_Processor", "A"},
-        {"sounds", "Win32_SoundDevice", "A"}, {"usb", "Win32_USBController", "A"}, {"video", "Win32_VideoController", "A"},
+        {"sounds", "Win32_SoundDevice", "A"}, {"usb", "Win32_USBController", "A"}, {"video", "Win32_VideoController", "AV"},
         {"printer", "Win32_Printer", "AP"}, {"memory", "Win32_PhysicalMemory", "M"}, {"operatingsystem", "Win32_OperatingSystem", "O"},
         {"bios", "Win32_BIOS", "B"}}
 
@@ -28,6 +28,9 @@ Public Class WMITests
                        <property name="Caption"><%= Types(i, 1) %></property>
                        <property name="Availability" type="uint16">3</property>
                        <property name="Capabilities" type="uint16[]"><value>3</value><value>4</value></property>
+                       <property name="PowerManagementCapabilities" type="uint16[]"><value>2</value><value>3</value></property>
+                       <property name="AcceleratorCapabilities" type="uint16[]"><value>2</value><value>3</value></property>
+                       <property name="PrinterState" type="uint32">0</property>
                        <property name="ConfigManagerErrorCode" type="uint32">22</property>
                        <property name="FormFactor" type="uint16">8</property>
                        <property name="OSType" type="uint16">18</property>
@@ -63,9 +66,12 @@ Public Class WMITests
             If kind.StartsWith("A") Then
                 Assert.Equal("Running or Full Power", Value(d, "Availability"))
                 Assert.Equal("Device is disabled", Value(d, "Config Manager Error Code"))
+                Assert.Equal("Disabled" & vbNewLine & "Enabled", Value(d, "Power Management Capabilities"))
             End If
+            If kind = "AV" Then Assert.Equal("Graphics Accelerator" & vbNewLine & "3-D Accelerator", Value(d, "Accelerator Capabilities"))
             If kind = "AC" Then Assert.Equal("Random Access" & vbNewLine & "Supports Writing", Value(d, "Capabilities"))
             If kind = "AP" Then Assert.Equal("Duplex Printing" & vbNewLine & "Copies", Value(d, "Capabilities"))
+            If kind = "AP" Then Assert.Equal("Idle", Value(d, "Printer State"))
             If kind = "M" Then Assert.Equal("DIMM", Value(d, "Form Factor"))
             If kind = "O" Then Assert.Equal("WINNT", Value(d, "OS Type"))
             If kind = "B" Then

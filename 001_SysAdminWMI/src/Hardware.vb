@@ -125,6 +125,10 @@ Public Class Hardware
         Return result
     End Function
 
+    Private Function Decode(ByVal Value As String, ByVal Decoder As Func(Of Int32, String)) As String
+        Return String.Join(vbNewLine, Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(v) Decoder(Convert.ToInt32(v))))
+    End Function
+
     Private Function CDROM() As List(Of List(Of ListItem))
         Dim list As New List(Of String)
         list.Add("Caption")
@@ -156,7 +160,7 @@ Public Class Hardware
                     cd(z).Value = Win32_DiskDrive.ConfigManagerErrorCode(Convert.ToInt32(cd(z).Value))
                 End If
                 If cd(z).Name = "Power Management Capabilities" Then
-                    cd(z).Value = Win32_DiskDrive.PowerManagementCapabilities(Convert.ToInt32(cd(z).Value))
+                    cd(z).Value = Decode(cd(z).Value, AddressOf Win32_DiskDrive.PowerManagementCapabilities)
                 End If
                 If cd(z).Name = "Status Info" Then
                     cd(z).Value = Win32_DiskDrive.StatusInfo(Convert.ToInt32(cd(z).Value))
@@ -198,7 +202,7 @@ Public Class Hardware
                     m(z).Value = Win32_DesktopMonitor.DisplayType(Convert.ToInt32(m(z).Value))
                 End If
                 If m(z).Name = "Power Management Capabilities" Then
-                    m(z).Value = Win32_DesktopMonitor.PowerManagementCapabilities(Convert.ToInt32(m(z).Value))
+                    m(z).Value = Decode(m(z).Value, AddressOf Win32_DesktopMonitor.PowerManagementCapabilities)
                 End If
                 If m(z).Name = "Status Info" Then
                     m(z).Value = Win32_DesktopMonitor.StatusInfo(Convert.ToInt32(m(z).Value))
@@ -286,7 +290,7 @@ Public Class Hardware
                     dd(z).Value = Win32_DiskDrive.ConfigManagerErrorCode(Convert.ToInt32(dd(z).Value))
                 End If
                 If dd(z).Name = "Power Management Capabilities" Then
-                    dd(z).Value = Win32_DiskDrive.PowerManagementCapabilities(Convert.ToInt32(dd(z).Value))
+                    dd(z).Value = Decode(dd(z).Value, AddressOf Win32_DiskDrive.PowerManagementCapabilities)
                 End If
                 If dd(z).Name = "Status Info" Then
                     dd(z).Value = Win32_DiskDrive.StatusInfo(Convert.ToInt32(dd(z).Value))
@@ -325,7 +329,7 @@ Public Class Hardware
                     ctrl(z).Value = Win32_IDEController.ConfigManagerErrorCode(Convert.ToInt32(ctrl(z).Value))
                 End If
                 If ctrl(z).Name = "Power Management Capabilities" Then
-                    ctrl(z).Value = Win32_IDEController.PowerManagementCapabilities(Convert.ToInt32(ctrl(z).Value))
+                    ctrl(z).Value = Decode(ctrl(z).Value, AddressOf Win32_IDEController.PowerManagementCapabilities)
                 End If
                 If ctrl(z).Name = "Status Info" Then
                     ctrl(z).Value = Win32_IDEController.StatusInfo(Convert.ToInt32(ctrl(z).Value))
@@ -367,7 +371,7 @@ Public Class Hardware
                     d(z).Value = Win32_Keyboard.ConfigManagerErrorCode(Convert.ToInt32(d(z).Value))
                 End If
                 If d(z).Name = "Power Management Capabilities" Then
-                    d(z).Value = Win32_Keyboard.PowerManagementCapabilities(Convert.ToInt32(d(z).Value))
+                    d(z).Value = Decode(d(z).Value, AddressOf Win32_Keyboard.PowerManagementCapabilities)
                 End If
                 If d(z).Name = "Status Info" Then
                     d(z).Value = Win32_Keyboard.StatusInfo(Convert.ToInt32(d(z).Value))
@@ -410,7 +414,7 @@ Public Class Hardware
                     m(z).Value = Win32_MotherboardDevice.ConfigManagerErrorCode(Convert.ToInt32(m(z).Value))
                 End If
                 If m(z).Name = "Power Management Capabilities" Then
-                    m(z).Value = Win32_MotherboardDevice.PowerManagementCapabilities(Convert.ToInt32(m(z).Value))
+                    m(z).Value = Decode(m(z).Value, AddressOf Win32_MotherboardDevice.PowerManagementCapabilities)
                 End If
                 If m(z).Name = "Status Info" Then
                     m(z).Value = Win32_MotherboardDevice.StatusInfo(Convert.ToInt32(m(z).Value))
@@ -459,7 +463,7 @@ Public Class Hardware
                     n(z).Value = Win32_NetworkAdapter.ConfigManagerErrorCode(Convert.ToInt32(n(z).Value))
                 End If
                 If n(z).Name = "Power Management Capabilities" Then
-                    n(z).Value = Win32_NetworkAdapter.PowerManagementCapabilities(Convert.ToInt32(n(z).Value))
+                    n(z).Value = Decode(n(z).Value, AddressOf Win32_NetworkAdapter.PowerManagementCapabilities)
                 End If
                 If n(z).Name = "Status Info" Then
                     n(z).Value = Win32_NetworkAdapter.StatusInfo(Convert.ToInt32(n(z).Value))
@@ -638,7 +642,7 @@ Public Class Hardware
                     l(z).Value = Win32_Processor.ConfigManagerErrorCode(Convert.ToInt32(l(z).Value))
                 End If
                 If l(z).Name = "Power Management Capabilities" Then
-                    l(z).Value = Win32_Processor.PowerManagementCapabilities(Convert.ToInt32(l(z).Value))
+                    l(z).Value = Decode(l(z).Value, AddressOf Win32_Processor.PowerManagementCapabilities)
                 End If
                 If l(z).Name = "Status Info" Then
                     l(z).Value = Win32_Processor.StatusInfo(Convert.ToInt32(l(z).Value))
@@ -705,7 +709,7 @@ Public Class Hardware
                     l(z).Value = Win32_PointingDevice.ConfigManagerErrorCode(Convert.ToInt32(l(z).Value))
                 End If
                 If l(z).Name = "Power Management Capabilities" Then
-                    l(z).Value = Win32_PointingDevice.PowerManagementCapabilities(Convert.ToInt32(l(z).Value))
+                    l(z).Value = Decode(l(z).Value, AddressOf Win32_PointingDevice.PowerManagementCapabilities)
                 End If
                 If l(z).Name = "Status Info" Then
                     l(z).Value = Win32_PointingDevice.StatusInfo(Convert.ToInt32(l(z).Value))
@@ -751,7 +755,7 @@ Public Class Hardware
                     m(z).Value = Win32_SoundDevice.ConfigManagerErrorCode(Convert.ToInt32(m(z).Value))
                 End If
                 If m(z).Name = "Power Management Capabilities" Then
-                    m(z).Value = Win32_SoundDevice.PowerManagementCapabilities(Convert.ToInt32(m(z).Value))
+                    m(z).Value = Decode(m(z).Value, AddressOf Win32_SoundDevice.PowerManagementCapabilities)
                 End If
                 If m(z).Name = "Status Info" Then
                     m(z).Value = Win32_SoundDevice.StatusInfo(Convert.ToInt32(m(z).Value))
@@ -788,7 +792,7 @@ Public Class Hardware
                     u(z).Value = Win32_USBController.ConfigManagerErrorCode(Convert.ToInt32(u(z).Value))
                 End If
                 If u(z).Name = "Power Management Capabilities" Then
-                    u(z).Value = Win32_USBController.PowerManagementCapabilities(Convert.ToInt32(u(z).Value))
+                    u(z).Value = Decode(u(z).Value, AddressOf Win32_USBController.PowerManagementCapabilities)
                 End If
                 If u(z).Name = "Status Info" Then
                     u(z).Value = Win32_USBController.StatusInfo(Convert.ToInt32(u(z).Value))
@@ -861,13 +865,13 @@ Public Class Hardware
                     l(z).Value = Win32_VideoController.ConfigManagerErrorCode(Convert.ToInt32(l(z).Value))
                 End If
                 If l(z).Name = "Power Management Capabilities" Then
-                    l(z).Value = Win32_VideoController.PowerManagementCapabilities(Convert.ToInt32(l(z).Value))
+                    l(z).Value = Decode(l(z).Value, AddressOf Win32_VideoController.PowerManagementCapabilities)
                 End If
                 If l(z).Name = "Status Info" Then
                     l(z).Value = Win32_VideoController.StatusInfo(Convert.ToInt32(l(z).Value))
                 End If
                 If l(z).Name = "Accelerator Capabilities" Then
-                    l(z).Value = Win32_VideoController.AcceleratorCapabilities(Convert.ToInt32(l(z).Value))
+                    l(z).Value = Decode(l(z).Value, AddressOf Win32_VideoController.AcceleratorCapabilities)
                 End If
                 If l(z).Name = "Current Scan Mode" Then
                     l(z).Value = Win32_VideoController.CurrentScanMode(Convert.ToInt32(l(z).Value))
@@ -982,7 +986,7 @@ Public Class Hardware
                     l(z).Value = Win32_Printer.ConfigManagerErrorCode(Convert.ToInt32(l(z).Value))
                 End If
                 If l(z).Name = "Power Management Capabilities" Then
-                    l(z).Value = Win32_Printer.PowerManagementCapabilities(Convert.ToInt32(l(z).Value))
+                    l(z).Value = Decode(l(z).Value, AddressOf Win32_Printer.PowerManagementCapabilities)
                 End If
                 If l(z).Name = "Status Info" Then
                     l(z).Value = Win32_Printer.StatusInfo(Convert.ToInt32(l(z).Value))

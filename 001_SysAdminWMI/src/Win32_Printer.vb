@@ -952,6 +952,8 @@ Public Class Win32_Printer
  Public Shared Function PrinterState(ByVal Value As Integer) As String
   Dim ReturnValue As String = ""
   Select Case Value
+   Case 0
+    ReturnValue = "Idle"
    Case 1
     ReturnValue = "Paused"
    Case 2

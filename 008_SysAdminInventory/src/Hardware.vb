@@ -178,6 +178,13 @@ Public Class Hardware
     End Function
 
     ''' <summary>
+    ''' Decodes each code of an array that HardwareList joined with ";", one text per line
+    ''' </summary>
+    Private Function Decode(ByVal Value As String, ByVal Decoder As Func(Of Int32, String)) As String
+        Return String.Join(vbNewLine, Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries).Select(Function(v) Decoder(Convert.ToInt32(v))))
+    End Function
+
+    ''' <summary>
     ''' CDROMS
     ''' </summary>
     Private Function CDROM() As List(Of List(Of HardwareListItem))
@@ -216,7 +223,7 @@ Public Class Hardware
                 ' text such as "3;4", or any other non-numeric text, throws FormatException.
                 ' Nothing in this function catches it, so the exception leaves Properties.
                 If lstDevice.Item(j).Name = "Config Manager Error Code" Then lstDevice.Item(j).Value = Win32_DiskDrive.ConfigManagerErrorCode(Convert.ToInt32(lstDevice.Item(j).Value))
-                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Win32_DiskDrive.PowerManagementCapabilities(Convert.ToInt32(lstDevice.Item(j).Value))
+                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Decode(lstDevice.Item(j).Value, AddressOf Win32_DiskDrive.PowerManagementCapabilities)
                 If lstDevice.Item(j).Name = "Status Info" Then lstDevice.Item(j).Value = Win32_DiskDrive.StatusInfo(Convert.ToInt32(lstDevice.Item(j).Value))
             Next
         Next
@@ -251,7 +258,7 @@ Public Class Hardware
                 If lstDevice.Item(j).Name = "Availability" Then lstDevice.Item(j).Value = Win32_DesktopMonitor.Availability(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Config Manager Error Code" Then lstDevice.Item(j).Value = Win32_DesktopMonitor.ConfigManagerErrorCode(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Display Type" Then lstDevice.Item(j).Value = Win32_DesktopMonitor.DisplayType(Convert.ToInt32(lstDevice.Item(j).Value))
-                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Win32_DesktopMonitor.PowerManagementCapabilities(Convert.ToInt32(lstDevice.Item(j).Value))
+                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Decode(lstDevice.Item(j).Value, AddressOf Win32_DesktopMonitor.PowerManagementCapabilities)
                 If lstDevice.Item(j).Name = "Status Info" Then lstDevice.Item(j).Value = Win32_DesktopMonitor.StatusInfo(Convert.ToInt32(lstDevice.Item(j).Value))
             Next
         Next
@@ -327,7 +334,7 @@ Public Class Hardware
                 If lstDevice.Item(j).Name = "Availability" Then lstDevice.Item(j).Value = Win32_DiskDrive.Availability(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Capabilities" Then lstDevice.Item(j).Value = Win32_DiskDrive.Capabilities(lstDevice.Item(j).Value)
                 If lstDevice.Item(j).Name = "Config Manager Error Code" Then lstDevice.Item(j).Value = Win32_DiskDrive.ConfigManagerErrorCode(Convert.ToInt32(lstDevice.Item(j).Value))
-                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Win32_DiskDrive.PowerManagementCapabilities(Convert.ToInt32(lstDevice.Item(j).Value))
+                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Decode(lstDevice.Item(j).Value, AddressOf Win32_DiskDrive.PowerManagementCapabilities)
                 If lstDevice.Item(j).Name = "Status Info" Then lstDevice.Item(j).Value = Win32_DiskDrive.StatusInfo(Convert.ToInt32(lstDevice.Item(j).Value))
             Next
         Next
@@ -355,11 +362,11 @@ Public Class Hardware
             Dim lstDevice As List(Of HardwareListItem) = lstOut.Item(i)
             For j = 0 To lstDevice.Count - 1
                 If lstDevice.Item(j).Name = "Availability" Then lstDevice.Item(j).Value = Win32_IDEController.Availability(Convert.ToInt32(lstDevice.Item(j).Value))
-                ' Capabilities is passed as text; the other decoded rows, Protocol Supported
-                ' included, must hold a single integer.
+                ' Capabilities is passed as text and Power Management Capabilities code by code;
+                ' the other decoded rows, Protocol Supported included, must hold a single integer.
                 If lstDevice.Item(j).Name = "Capabilities" Then lstDevice.Item(j).Value = Win32_IDEController.Capabilities(lstDevice.Item(j).Value)
                 If lstDevice.Item(j).Name = "Config Manager Error Code" Then lstDevice.Item(j).Value = Win32_IDEController.ConfigManagerErrorCode(Convert.ToInt32(lstDevice.Item(j).Value))
-                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Win32_IDEController.PowerManagementCapabilities(Convert.ToInt32(lstDevice.Item(j).Value))
+                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Decode(lstDevice.Item(j).Value, AddressOf Win32_IDEController.PowerManagementCapabilities)
                 If lstDevice.Item(j).Name = "Status Info" Then lstDevice.Item(j).Value = Win32_IDEController.StatusInfo(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Protocol Supported" Then lstDevice.Item(j).Value = Win32_IDEController.ProtocolSupported(Convert.ToInt32(lstDevice.Item(j).Value))
             Next
@@ -389,10 +396,10 @@ Public Class Hardware
             For j = 0 To lstDevice.Count - 1
                 If lstDevice.Item(j).Name = "Availability" Then lstDevice.Item(j).Value = Win32_Keyboard.Availability(Convert.ToInt32(lstDevice.Item(j).Value))
                 ' Capabilities is passed as text; Password goes through Convert.ToInt32 like
-                ' the other coded rows, so it must be integer text.
+                ' the other single coded rows, so it must be integer text.
                 If lstDevice.Item(j).Name = "Capabilities" Then lstDevice.Item(j).Value = Win32_Keyboard.Capabilities(lstDevice.Item(j).Value)
                 If lstDevice.Item(j).Name = "Config Manager Error Code" Then lstDevice.Item(j).Value = Win32_Keyboard.ConfigManagerErrorCode(Convert.ToInt32(lstDevice.Item(j).Value))
-                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Win32_Keyboard.PowerManagementCapabilities(Convert.ToInt32(lstDevice.Item(j).Value))
+                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Decode(lstDevice.Item(j).Value, AddressOf Win32_Keyboard.PowerManagementCapabilities)
                 If lstDevice.Item(j).Name = "Status Info" Then lstDevice.Item(j).Value = Win32_Keyboard.StatusInfo(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Password" Then lstDevice.Item(j).Value = Win32_Keyboard.Password(Convert.ToInt32(lstDevice.Item(j).Value))
             Next
@@ -426,7 +433,7 @@ Public Class Hardware
                 ' as returned.
                 If lstDevice.Item(j).Name = "Capabilities" Then lstDevice.Item(j).Value = Win32_MotherboardDevice.Capabilities(lstDevice.Item(j).Value)
                 If lstDevice.Item(j).Name = "Config Manager Error Code" Then lstDevice.Item(j).Value = Win32_MotherboardDevice.ConfigManagerErrorCode(Convert.ToInt32(lstDevice.Item(j).Value))
-                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Win32_MotherboardDevice.PowerManagementCapabilities(Convert.ToInt32(lstDevice.Item(j).Value))
+                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Decode(lstDevice.Item(j).Value, AddressOf Win32_MotherboardDevice.PowerManagementCapabilities)
                 If lstDevice.Item(j).Name = "Status Info" Then lstDevice.Item(j).Value = Win32_MotherboardDevice.StatusInfo(Convert.ToInt32(lstDevice.Item(j).Value))
             Next
         Next
@@ -469,7 +476,7 @@ Public Class Hardware
                 If lstDevice.Item(j).Name = "Availability" Then lstDevice.Item(j).Value = Win32_NetworkAdapter.Availability(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Capabilities" Then lstDevice.Item(j).Value = Win32_NetworkAdapter.Capabilities(lstDevice.Item(j).Value)
                 If lstDevice.Item(j).Name = "Config Manager Error Code" Then lstDevice.Item(j).Value = Win32_NetworkAdapter.ConfigManagerErrorCode(Convert.ToInt32(lstDevice.Item(j).Value))
-                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Win32_NetworkAdapter.PowerManagementCapabilities(Convert.ToInt32(lstDevice.Item(j).Value))
+                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Decode(lstDevice.Item(j).Value, AddressOf Win32_NetworkAdapter.PowerManagementCapabilities)
                 If lstDevice.Item(j).Name = "Status Info" Then lstDevice.Item(j).Value = Win32_NetworkAdapter.StatusInfo(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Net Connection Status" Then lstDevice.Item(j).Value = Win32_NetworkAdapter.NetConnectionStatus(Convert.ToInt32(lstDevice.Item(j).Value))
             Next
@@ -634,7 +641,7 @@ Public Class Hardware
             For j = 0 To lstDevice.Count - 1
                 If lstDevice.Item(j).Name = "Availability" Then lstDevice.Item(j).Value = Win32_Processor.Availability(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Config Manager Error Code" Then lstDevice.Item(j).Value = Win32_Processor.ConfigManagerErrorCode(Convert.ToInt32(lstDevice.Item(j).Value))
-                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Win32_Processor.PowerManagementCapabilities(Convert.ToInt32(lstDevice.Item(j).Value))
+                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Decode(lstDevice.Item(j).Value, AddressOf Win32_Processor.PowerManagementCapabilities)
                 If lstDevice.Item(j).Name = "Status Info" Then lstDevice.Item(j).Value = Win32_Processor.StatusInfo(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Architecture" Then lstDevice.Item(j).Value = Win32_Processor.Architecture(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Cpu Status" Then lstDevice.Item(j).Value = Win32_Processor.CpuStatus(Convert.ToInt32(lstDevice.Item(j).Value))
@@ -682,7 +689,7 @@ Public Class Hardware
             For j = 0 To lstDevice.Count - 1
                 If lstDevice.Item(j).Name = "Availability" Then lstDevice.Item(j).Value = Win32_PointingDevice.Availability(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Config Manager Error Code" Then lstDevice.Item(j).Value = Win32_PointingDevice.ConfigManagerErrorCode(Convert.ToInt32(lstDevice.Item(j).Value))
-                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Win32_PointingDevice.PowerManagementCapabilities(Convert.ToInt32(lstDevice.Item(j).Value))
+                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Decode(lstDevice.Item(j).Value, AddressOf Win32_PointingDevice.PowerManagementCapabilities)
                 If lstDevice.Item(j).Name = "Status Info" Then lstDevice.Item(j).Value = Win32_PointingDevice.StatusInfo(Convert.ToInt32(lstDevice.Item(j).Value))
                 ' Device Interface, Handedness and Pointing Type are decoded from integer
                 ' text. Thresholds, resolution and sample rate are shown raw.
@@ -717,7 +724,7 @@ Public Class Hardware
             For j = 0 To lstDevice.Count - 1
                 If lstDevice.Item(j).Name = "Availability" Then lstDevice.Item(j).Value = Win32_SoundDevice.Availability(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Config Manager Error Code" Then lstDevice.Item(j).Value = Win32_SoundDevice.ConfigManagerErrorCode(Convert.ToInt32(lstDevice.Item(j).Value))
-                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Win32_SoundDevice.PowerManagementCapabilities(Convert.ToInt32(lstDevice.Item(j).Value))
+                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Decode(lstDevice.Item(j).Value, AddressOf Win32_SoundDevice.PowerManagementCapabilities)
                 If lstDevice.Item(j).Name = "Status Info" Then lstDevice.Item(j).Value = Win32_SoundDevice.StatusInfo(Convert.ToInt32(lstDevice.Item(j).Value))
             Next
         Next
@@ -747,7 +754,7 @@ Public Class Hardware
             For j = 0 To lstDevice.Count - 1
                 If lstDevice.Item(j).Name = "Availability" Then lstDevice.Item(j).Value = Win32_USBController.Availability(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Config Manager Error Code" Then lstDevice.Item(j).Value = Win32_USBController.ConfigManagerErrorCode(Convert.ToInt32(lstDevice.Item(j).Value))
-                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Win32_USBController.PowerManagementCapabilities(Convert.ToInt32(lstDevice.Item(j).Value))
+                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Decode(lstDevice.Item(j).Value, AddressOf Win32_USBController.PowerManagementCapabilities)
                 If lstDevice.Item(j).Name = "Status Info" Then lstDevice.Item(j).Value = Win32_USBController.StatusInfo(Convert.ToInt32(lstDevice.Item(j).Value))
                 ' Protocol Supported is decoded from integer text; Max Number Controlled is
                 ' shown raw.
@@ -813,11 +820,11 @@ Public Class Hardware
             For j = 0 To lstDevice.Count - 1
                 If lstDevice.Item(j).Name = "Availability" Then lstDevice.Item(j).Value = Win32_VideoController.Availability(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Config Manager Error Code" Then lstDevice.Item(j).Value = Win32_VideoController.ConfigManagerErrorCode(Convert.ToInt32(lstDevice.Item(j).Value))
-                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Win32_VideoController.PowerManagementCapabilities(Convert.ToInt32(lstDevice.Item(j).Value))
+                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Decode(lstDevice.Item(j).Value, AddressOf Win32_VideoController.PowerManagementCapabilities)
                 If lstDevice.Item(j).Name = "Status Info" Then lstDevice.Item(j).Value = Win32_VideoController.StatusInfo(Convert.ToInt32(lstDevice.Item(j).Value))
-                ' These rows are decoded from integer text. Resolutions, refresh rates, memory
-                ' sizes and the driver date are shown as returned.
-                If lstDevice.Item(j).Name = "Accelerator Capabilities" Then lstDevice.Item(j).Value = Win32_VideoController.AcceleratorCapabilities(Convert.ToInt32(lstDevice.Item(j).Value))
+                ' Accelerator Capabilities is decoded code by code, the rows after it from integer
+                ' text. Resolutions, refresh rates, memory sizes and the driver date are shown as returned.
+                If lstDevice.Item(j).Name = "Accelerator Capabilities" Then lstDevice.Item(j).Value = Decode(lstDevice.Item(j).Value, AddressOf Win32_VideoController.AcceleratorCapabilities)
                 If lstDevice.Item(j).Name = "Current Scan Mode" Then lstDevice.Item(j).Value = Win32_VideoController.CurrentScanMode(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Dither Type" Then lstDevice.Item(j).Value = Win32_VideoController.DitherType(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "ICM Intent" Then lstDevice.Item(j).Value = Win32_VideoController.ICMIntent(Convert.ToInt32(lstDevice.Item(j).Value))
@@ -917,11 +924,12 @@ Public Class Hardware
                 If lstDevice.Item(j).Name = "Availability" Then lstDevice.Item(j).Value = Win32_Printer.Availability(Convert.ToInt32(lstDevice.Item(j).Value))
                 If lstDevice.Item(j).Name = "Capabilities" Then lstDevice.Item(j).Value = Win32_Printer.Capabilities(lstDevice.Item(j).Value)
                 If lstDevice.Item(j).Name = "Config Manager Error Code" Then lstDevice.Item(j).Value = Win32_Printer.ConfigManagerErrorCode(Convert.ToInt32(lstDevice.Item(j).Value))
-                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Win32_Printer.PowerManagementCapabilities(Convert.ToInt32(lstDevice.Item(j).Value))
+                If lstDevice.Item(j).Name = "Power Management Capabilities" Then lstDevice.Item(j).Value = Decode(lstDevice.Item(j).Value, AddressOf Win32_Printer.PowerManagementCapabilities)
                 If lstDevice.Item(j).Name = "Status Info" Then lstDevice.Item(j).Value = Win32_Printer.StatusInfo(Convert.ToInt32(lstDevice.Item(j).Value))
                 ' Current Capabilities, Default Capabilities, Languages Supported and Paper
                 ' Sizes Supported are passed as text, like Capabilities. Every other decoded
-                ' row here goes through Convert.ToInt32 and must hold a single integer.
+                ' row here but Power Management Capabilities goes through Convert.ToInt32 and
+                ' must hold a single integer.
                 If lstDevice.Item(j).Name = "Current Capabilities" Then lstDevice.Item(j).Value = Win32_Printer.CurrentCapabilities(lstDevice.Item(j).Value)
                 If lstDevice.Item(j).Name = "Default Capabilities" Then lstDevice.Item(j).Value = Win32_Printer.DefaultCapabilities(lstDevice.Item(j).Value)
                 If lstDevice.Item(j).Name = "Current Language" Then lstDevice.Item(j).Value = Win32_Printer.CurrentLanguage(Convert.ToInt32(lstDevice.Item(j).Value))

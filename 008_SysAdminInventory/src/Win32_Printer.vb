@@ -1116,13 +1116,14 @@ Public Class Win32_Printer
     ''' <summary>Converts the Printer State Code to Text</summary>
     ''' <param name="Value">The Printer State Code</param>
     Public Shared Function PrinterState(Value As Int32) As String
-        ' Codes run from 1 to 25, with no case for 0. So 0 returns the empty string, like any
-        ' other unmapped code. This numbering is unrelated to PrinterStatus and
-        ' ExtendedPrinterStatus. For example, 4 is "Paper Jam" here but "Printing" in those two,
-        ' so these cases must not be shared with them.
+        ' Codes run from 0 (Idle) to 25, and any other code returns the empty string. This
+        ' numbering is unrelated to PrinterStatus and ExtendedPrinterStatus. For example, 4 is
+        ' "Paper Jam" here but "Printing" in those two, so these cases must not be shared with them.
         Dim result As String = ""
 
         Select Case Value
+            Case 0
+                result = "Idle"
             Case 1
                 result = "Paused"
             Case 2
