@@ -98,6 +98,8 @@ Public Class WMITests
         Dim items = w.GetProperties2("PC1", "Select * From Win32_Product", New ArrayList From {"Version"})
         Assert.Equal({"19.00", "8.5"}, items.Select(Function(i) CStr(i.Value)))
         Assert.All(items, Sub(i) Assert.Equal("Version", i.Name))
+        items = w.GetProperties2("PC1", "Select * From Win32_Product", New ArrayList From {"Caption", "Version"})
+        Assert.Equal({"Caption 7-Zip", "Version 19.00", "Caption Notepad++", "Version 8.5"}, items.Select(Function(i) i.Name & " " & i.Value))
         Assert.Empty(w.GetProperties2("PC9", "Select * From Win32_Product", New ArrayList From {"Version"}))
     End Sub
 

@@ -23,12 +23,12 @@ Public Class WMI
             Dim searcher As New ManagementObjectSearcher(scope, New SelectQuery(QueryString))
             Dim queryCollection As ManagementObjectCollection = searcher.Get()
             For Each m As ManagementObject In queryCollection
-                Dim retItem As New ListItem
                 For i As Integer = 0 To Params.Count - 1
+                    Dim retItem As New ListItem
                     retItem.Name = Params(i)
                     retItem.Value = m(Params(i).ToString())
+                    retList.Add(retItem)
                 Next i
-                retList.Add(retItem)
             Next m
         Catch ex As Exception
 
