@@ -88,6 +88,12 @@ Public Class WMITests
     End Sub
 
     <Fact>
+    Public Sub CapabilitiesOfNoCodesGiveNoText()
+        Assert.Equal("", Win32_Processor.Capabilities(""))
+        Assert.Equal("Random Access", Win32_Processor.Capabilities("3;"))
+    End Sub
+
+    <Fact>
     Public Sub GetPropertiesReadsTheQueriedRows()
         Dim w As New SysAdmin.WMI.WMI
         Dim rows = w.GetProperties("PC1", "Select Caption, Version From Win32_Product", New ArrayList From {"Caption", "Version"})

@@ -1,7 +1,7 @@
 Public Class Win32_BIOS
     Public Shared Function BIOSCharacteristics(Value As Object) As String
         Dim result As String = ""
-        Dim items As String() = Value.Split(";")
+        Dim items As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         For index As Integer = 0 To items.Length - 1
             Dim temp As String = ""
             Dim previous As String = result

@@ -43,7 +43,7 @@ Public Class Win32_IDEController
 
     Public Shared Function Capabilities(Value As String) As String
         Dim result As String = ""
-        Dim items As String() = Value.Split(";"c)
+        Dim items As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         For index As Integer = 0 To items.Length - 1
             Dim temp As String = ""
             Select Case Convert.ToInt32(items(index))

@@ -77,7 +77,7 @@ Public Class Win32_MotherboardDevice
         '11  Supports Dual-Sided Media
         '12  Ejection Prior to Drive Dismount Not Required
         Dim strReturn As String = ""
-        Dim arrCapabilities() As String = Value.Split(";"c)
+        Dim arrCapabilities() As String = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         For intCount As Int32 = 0 To arrCapabilities.Length - 1
             Dim strValue As String = ""
             Select Case Convert.ToInt32(arrCapabilities(intCount))

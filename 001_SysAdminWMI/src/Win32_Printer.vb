@@ -45,7 +45,7 @@ Public Class Win32_Printer
  Public Shared Function Capabilities(ByVal Value As String) As String
   Dim ReturnValue As String = ""
   Dim Items As String = ""
-  Dim pieces As String() = Value.Split(";"c)
+  Dim pieces As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
   For i0 As Integer = 0 To pieces.Length - 1
    Dim seperator As String = ""
    ReturnValue = ""
@@ -210,7 +210,7 @@ Public Class Win32_Printer
  Public Shared Function CurrentCapabilities(ByVal Value As String) As String
   Dim ReturnValue As String = ""
   Dim Items As String = ""
-  Dim pieces As String() = Value.Split(";"c)
+  Dim pieces As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
   For i0 As Integer = 0 To pieces.Length - 1
    Dim seperator As String = ""
    ReturnValue = ""
@@ -373,7 +373,7 @@ Public Class Win32_Printer
  Public Shared Function DefaultCapabilities(ByVal Value As String) As String
   Dim ReturnValue As String = ""
   Dim Items As String = ""
-  Dim pieces As String() = Value.Split(";"c)
+  Dim pieces As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
   For i0 As Integer = 0 To pieces.Length - 1
    Dim seperator As String = ""
    ReturnValue = ""
@@ -646,7 +646,7 @@ Public Class Win32_Printer
  Public Shared Function LanguagesSupported(ByVal Value As String) As String
   Dim ReturnValue As String = ""
   Dim Items As String = ""
-  Dim pieces As String() = Value.Split(";"c)
+  Dim pieces As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
   For i0 As Integer = 0 To pieces.Length - 1
    Dim seperator As String = ""
    ReturnValue = ""
@@ -819,7 +819,7 @@ Public Class Win32_Printer
  Public Shared Function PaperSizesSupported(ByVal Value As String) As String
   Dim ReturnValue As String = ""
   Dim Items As String = ""
-  Dim pieces As String() = Value.Split(";"c)
+  Dim pieces As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
   For i0 As Integer = 0 To pieces.Length - 1
    Dim seperator As String = ""
    ReturnValue = ""

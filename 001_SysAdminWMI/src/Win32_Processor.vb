@@ -56,7 +56,7 @@ Public Class Win32_Processor
         Dim Counter As Integer
 
         CapabilitiesText = ""
-        Functions = Value.Split(";"c)
+        Functions = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
 
         For Counter = 0 To Functions.Length - 1
 

@@ -77,15 +77,14 @@ Public Class Win32_Keyboard
         'Description: Array of the specific capabilities of the logical device.
 
         Dim VReturn As String = ""
-        ' Split always yields at least one element, so the loop below runs even for an empty
-        ' string. A Nothing argument throws NullReferenceException here, before any lookup.
-        Dim A() As String = Value.Split(";"c)
+        ' Split drops empty pieces, so an empty string gives an empty result. A Nothing
+        ' argument throws NullReferenceException here, before any lookup.
+        Dim A() As String = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
 
         For Index As Integer = 0 To A.Length - 1
             Dim B As String = ""
-            ' Each piece must be a whole decimal number within Int32 range. An empty piece, such
-            ' as the one produced by "" or a trailing ";" in "4;", throws FormatException. Text
-            ' like "x" does the same, and a value past Int32 throws OverflowException. Nothing is
+            ' Each piece must be a whole decimal number within Int32 range. Text like "x"
+            ' throws FormatException, and a value past Int32 throws OverflowException. Nothing is
             ' caught here, so the exception reaches the caller.
             Select Case Convert.ToInt32(A(Index))
                 Case 0
@@ -420,18 +419,18 @@ Public Class Win32_MotherboardDevice
 
     ''' <summary>
     ''' Same input rules as the keyboard version. The input is a ";"-separated list of whole
-    ''' numbers, and an empty piece, text that is not a number or Nothing throws. The output has one
-    ''' line per element and no trailing newline.
+    ''' numbers whose empty pieces are skipped, and text that is not a number or Nothing throws. The
+    ''' output has one line per element and no trailing newline.
     ''' </summary>
     Public Shared Function Capabilities(ByVal Value As String) As String
         'Description: Array of the specific capabilities of the logical device.
 
         Dim VReturn As String = ""
-        Dim A() As String = Value.Split(";"c)
+        Dim A() As String = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
 
         For Index As Integer = 0 To A.Length - 1
             Dim B As String = ""
-            ' Convert.ToInt32 throws on an empty or non-numeric piece. It also throws on a value
+            ' Convert.ToInt32 throws on a non-numeric piece. It also throws on a value
             ' outside Int32 range, and nothing here catches it.
             Select Case Convert.ToInt32(A(Index))
                 Case 0
@@ -728,14 +727,14 @@ Public Class Win32_NetworkAdapter
     End Function
 
     ''' <summary>
-    ''' Same input rules as the other Capabilities functions. An empty string, a trailing ";" or a
+    ''' Same input rules as the other Capabilities functions. Empty pieces are skipped, and a
     ''' non-numeric piece throws instead of returning text.
     ''' </summary>
     Public Shared Function Capabilities(ByVal Value As String) As String
         'Description: Array of the specific capabilities of the logical device.
 
         Dim VReturn As String = ""
-        Dim A() As String = Value.Split(";"c)
+        Dim A() As String = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
 
         For Index As Integer = 0 To A.Length - 1
             Dim B As String = ""

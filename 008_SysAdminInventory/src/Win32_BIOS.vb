@@ -11,12 +11,12 @@ Public Class Win32_BIOS
     ''' </summary>
     Public Shared Function BIOSCharacteristics(Value) As String
         Dim tmp As String = ""
-        Dim Value2 As String() = Value.Split(";")
+        Dim Value2 As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         Dim out As String
         For i As Integer = 0 To Value2.Length - 1
             out = ""
-            ' An empty piece, such as one from "" or a trailing ";", makes Convert.ToInt32
-            ' throw FormatException. A non-numeric piece does the same, and a number outside
+            ' Split has dropped empty pieces, such as one from "" or a trailing ";". A
+            ' non-numeric piece makes Convert.ToInt32 throw FormatException, and a number outside
             ' the Int32 range throws OverflowException.
             Select Case Convert.ToInt32(Value2(i))
                 Case 0

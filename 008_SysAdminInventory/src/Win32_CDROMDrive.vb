@@ -55,15 +55,15 @@ Public Class Win32_CDROMDrive
     ''' </summary>
     Public Shared Function Capabilities(Value As String) As String
         Dim tmp As String = ""
-        Dim Value2 As String() = Value.Split(";")
+        Dim Value2 As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         Dim out As String
         For i As Integer = 0 To Value2.Length - 1
             ' Reset for each code, so an unmatched code yields an empty line instead of
             ' repeating the previous code's text.
             out = ""
-            ' An empty string or a trailing ';' produces an empty piece, and Convert.ToInt32
-            ' throws FormatException on it. The whole call then fails rather than skipping
-            ' that piece.
+            ' An empty string or a trailing ';' produces no piece, since Split drops empty
+            ' ones. A non-numeric piece makes Convert.ToInt32 throw FormatException, and the
+            ' whole call then fails.
             Select Case Convert.ToInt32(Value2(i))
                 Case 0
                     out = "Unknown"

@@ -54,9 +54,9 @@ Public Class Win32_DiskDrive
     ''' </summary>
     Public Shared Function Capabilities(Value As String) As String
         Dim tmp As String = ""
-        ' A null Value throws NullReferenceException here. An empty string splits into a
-        ' single empty piece.
-        Dim Value2 As String() = Value.Split(";")
+        ' A null Value throws NullReferenceException here. Empty pieces are dropped, so an
+        ' empty string gives an empty result.
+        Dim Value2 As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         Dim out As String
         For i As Integer = 0 To Value2.Length - 1
             ' Cleared on each pass, so a code outside 0 to 12 leaves an empty line rather than
@@ -64,8 +64,7 @@ Public Class Win32_DiskDrive
             ' and nothing after it.
             out = ""
             ' Any piece that is not a whole number makes Convert.ToInt32 throw FormatException
-            ' and ends the whole call. This includes the empty piece from "" or a trailing
-            ' ';'. A value beyond Int32 throws OverflowException.
+            ' and ends the whole call. A value beyond Int32 throws OverflowException.
             Select Case Convert.ToInt32(Value2(i))
                 Case 0
                     out = "Unknown"

@@ -54,16 +54,16 @@ Public Class Win32_IDEController
     ''' </summary>
     Public Shared Function Capabilities(Value As String) As String
         Dim tmp As String = ""
-        ' A null Value throws NullReferenceException here. An empty string splits into one
-        ' empty piece, which fails at the conversion below.
-        Dim Value2 As String() = Value.Split(";")
+        ' A null Value throws NullReferenceException here. Empty pieces are dropped, so an
+        ' empty string gives an empty result.
+        Dim Value2 As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         Dim out As String
         For i As Integer = 0 To Value2.Length - 1
             ' Reset for each code, so an unmatched code such as 13 adds an empty line and
             ' never repeats the text of the code before it. The line count therefore always
             ' equals the code count.
             out = ""
-            ' Convert.ToInt32 throws FormatException on an empty or non-numeric piece and
+            ' Convert.ToInt32 throws FormatException on a non-numeric piece and
             ' OverflowException beyond the Int32 range. One bad piece fails the whole string,
             ' and no partial text is returned.
             Select Case Convert.ToInt32(Value2(i))

@@ -63,12 +63,12 @@ Public Class Win32_Printer
         Dim Value2 As String
 
         ' Value must be a non-null, semicolon-separated list of integer codes, such as "2;3;4". A
-        ' null Value fails at Split with a NullReferenceException. An empty string, a doubled or
-        ' trailing semicolon, or any non-numeric piece leaves an element that Convert.ToInt32
-        ' rejects with a FormatException. A piece outside the Int32 range raises an
-        ' OverflowException. In each case the whole call fails; no piece is skipped. Spaces around
+        ' null Value fails at Split with a NullReferenceException. The empty pieces of an empty
+        ' string or a doubled or trailing semicolon are skipped. Any non-numeric piece leaves an
+        ' element that Convert.ToInt32 rejects with a FormatException. A piece outside the Int32
+        ' range raises an OverflowException. In each case the whole call fails. Spaces around
         ' a piece are accepted by the integer parse, so "2; 3" works.
-        myArray = Value.Split(";"c)
+        myArray = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         For Counter = 0 To myArray.Length - 1
             ' The text is reset for every element. Without this, an unmapped code would repeat the
             ' previous element's text instead of producing an empty line.
@@ -276,9 +276,9 @@ Public Class Win32_Printer
         Dim Counter As Int32
         Dim Value2 As String
 
-        ' Same list contract as Capabilities. A null, empty or non-numeric piece throws, and the
-        ' texts are joined with CRLF and no trailing break.
-        myArray = Value.Split(";"c)
+        ' Same list contract as Capabilities. Empty pieces are skipped, a null Value or a
+        ' non-numeric piece throws, and the texts are joined with CRLF and no trailing break.
+        myArray = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         For Counter = 0 To myArray.Length - 1
             Value2 = ""
             ' This is the same 0 to 21 table as in Capabilities and DefaultCapabilities. Keep all
@@ -460,9 +460,9 @@ Public Class Win32_Printer
         Dim Counter As Int32
         Dim Value2 As String
 
-        ' Same list contract as Capabilities. A null, empty or non-numeric piece throws, and the
-        ' texts are joined with CRLF and no trailing break.
-        myArray = Value.Split(";"c)
+        ' Same list contract as Capabilities. Empty pieces are skipped, a null Value or a
+        ' non-numeric piece throws, and the texts are joined with CRLF and no trailing break.
+        myArray = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         For Counter = 0 To myArray.Length - 1
             Value2 = ""
             ' This is the same 0 to 21 table as in Capabilities and CurrentCapabilities. Keep all
@@ -779,9 +779,9 @@ Public Class Win32_Printer
         Dim Counter As Int32
         Dim Value2 As String
 
-        ' Same list contract as Capabilities. A null, empty or non-numeric piece throws, and the
-        ' texts are joined with CRLF and no trailing break.
-        myArray = Value.Split(";"c)
+        ' Same list contract as Capabilities. Empty pieces are skipped, a null Value or a
+        ' non-numeric piece throws, and the texts are joined with CRLF and no trailing break.
+        myArray = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         For Counter = 0 To myArray.Length - 1
             Value2 = ""
             ' Language codes start at 1, so an element "0" produces an empty line in the output.
@@ -974,9 +974,9 @@ Public Class Win32_Printer
         Dim Counter As Int32
         Dim Value2 As String
 
-        ' Same list contract as Capabilities. A null, empty or non-numeric piece throws, and the
-        ' texts are joined with CRLF and no trailing break.
-        myArray = Value.Split(";"c)
+        ' Same list contract as Capabilities. Empty pieces are skipped, a null Value or a
+        ' non-numeric piece throws, and the texts are joined with CRLF and no trailing break.
+        myArray = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         For Counter = 0 To myArray.Length - 1
             Value2 = ""
             ' Paper codes run from 0 to 59. Any element above 59, or below 0, yields an empty line

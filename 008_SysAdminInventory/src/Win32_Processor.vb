@@ -55,13 +55,12 @@ Public Class Win32_Processor
     Public Shared Function Capabilities(Value As String) As String
         Dim temp As String()
         Dim capb As String = ""
-        ' Splitting keeps empty entries. An empty Value, or a trailing or doubled semicolon,
-        ' produces an empty element that the conversion below rejects. A Value of Nothing
-        ' throws here.
-        temp = Value.Split(";"c)
+        ' Splitting drops empty entries, so an empty Value, or a trailing or doubled semicolon,
+        ' adds no element. A Value of Nothing throws here.
+        temp = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         For i As Integer = 0 To temp.Length - 1
             Dim str As String = ""
-            ' Convert.ToInt32 throws FormatException for empty or non-numeric text and
+            ' Convert.ToInt32 throws FormatException for non-numeric text and
             ' OverflowException for numbers outside the Int32 range. Nothing here catches
             ' either, so one bad entry aborts the whole list.
             Select Case Convert.ToInt32(temp(i))
