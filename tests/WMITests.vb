@@ -82,9 +82,9 @@ Public Class WMITests
     End Sub
 
     <Fact>
-    Public Sub PropertiesGiveEmptyListForUnknownTypeOrUnreachableComputer()
+    Public Sub PropertiesGiveEmptyListForUnknownTypeAndFailForUnreachableComputer()
         Assert.Empty(New Hardware("PC1").Properties("floppy"))
-        Assert.Empty(New Hardware("PC9").Properties("bios"))
+        Assert.ThrowsAny(Of Exception)(Function() New Hardware("PC9").Properties("bios"))
     End Sub
 
     <Fact>

@@ -73,6 +73,7 @@ Public Class Hardware
                 List.Add(Properties)
             Next
         Catch
+            Throw
         End Try
         Return List
     End Function
