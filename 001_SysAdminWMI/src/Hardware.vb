@@ -447,7 +447,6 @@ Public Class Hardware
         list.Add("Speed")
         list.Add("Power Management Capabilities")
         list.Add("Status Info")
-        list.Add("Status")
         Dim results = HardwareList(Load("Win32_NetworkAdapter"), list)
 
         For i = 0 To results.Count - 1
@@ -627,7 +626,6 @@ Public Class Hardware
         list.Add("Upgrade Method")
         list.Add("Version")
         list.Add("Voltage Caps")
-        list.Add("Status Info")
         list.Add("Status")
 
         Dim results = HardwareList(Load("Win32_Processor"), list)
@@ -686,7 +684,6 @@ Public Class Hardware
         list.Add("Hardware Type")
         list.Add("Inf File Name")
         list.Add("Inf Section")
-        list.Add("Install Date")
         list.Add("Is Locked")
         list.Add("Number Of Buttons")
         list.Add("Pointing Type")
@@ -969,7 +966,6 @@ Public Class Hardware
         list.Add("Vertical Resolution")
         list.Add("Work Offline")
         list.Add("Power Management Capabilities")
-        list.Add("Status Info")
         list.Add("Status")
         Dim results = HardwareList(Load("Win32_Printer"), list)
 

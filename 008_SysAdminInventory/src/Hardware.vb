@@ -464,8 +464,6 @@ Public Class Hardware
         lstDisp.Add("Speed")
         lstDisp.Add("Power Management Capabilities")
         lstDisp.Add("Status Info")
-        ' "Status" is listed a second time, so each adapter gets two "Status" rows.
-        lstDisp.Add("Status")
 
         ' Every instance the class returns is listed; nothing here filters adapters by
         ' Installed or by connection status.
@@ -628,9 +626,6 @@ Public Class Hardware
         lstDisp.Add("Upgrade Method")
         lstDisp.Add("Version")
         lstDisp.Add("Voltage Caps")
-        ' "Status Info" already appears above, so each processor gets two such rows, and the
-        ' loop below decodes both.
-        lstDisp.Add("Status Info")
         lstDisp.Add("Status")
 
         ' There is one inner list per Win32_Processor instance, so a machine with several
@@ -670,8 +665,6 @@ Public Class Hardware
         lstDisp.Add("Hardware Type")
         lstDisp.Add("Inf File Name")
         lstDisp.Add("Inf Section")
-        ' "Install Date" already appears above, so each pointing device gets two such rows.
-        lstDisp.Add("Install Date")
         lstDisp.Add("Is Locked")
         lstDisp.Add("Number Of Buttons")
         lstDisp.Add("Pointing Type")
@@ -912,9 +905,6 @@ Public Class Hardware
         lstDisp.Add("Vertical Resolution")
         lstDisp.Add("Work Offline")
         lstDisp.Add("Power Management Capabilities")
-        ' "Status Info" already appears above, so each printer gets two such rows, and the
-        ' loop below decodes both.
-        lstDisp.Add("Status Info")
         lstDisp.Add("Status")
 
         Dim lstOut As List(Of List(Of HardwareListItem)) = HardwareList(Load("Win32_Printer"), lstDisp)
