@@ -63,7 +63,8 @@ Public Class Hardware
             WmiClass.Options.UseAmendedQualifiers = True
             Dim QDC As QualifierDataCollection = WmiClass.Qualifiers
 
-            For Each Drive As ManagementObject In WmiClass.GetInstances()
+            Dim Instances As ManagementObjectCollection = WmiClass.GetInstances()
+            For Each Drive As ManagementObject In Instances
                 Dim Properties As New Hashtable(StringComparer.OrdinalIgnoreCase) ' WMI names ignore case: the label "BIOS Characteristics" reads BiosCharacteristics
 
                 For Each PD In Drive.Properties
@@ -71,7 +72,10 @@ Public Class Hardware
                 Next
 
                 List.Add(Properties)
+                Drive.Dispose()
             Next
+            Instances.Dispose()
+            WmiClass.Dispose()
         Catch
             Throw
         End Try

@@ -11,7 +11,10 @@ Public Class WMI
                 retItem.Add(Params(i), m(Params(i).ToString()))
             Next i
             retList.Add(retItem)
+            m.Dispose()
         Next m
+        queryCollection.Dispose()
+        searcher.Dispose()
         Return retList
     End Function 'GetProperties
 
@@ -29,7 +32,10 @@ Public Class WMI
                     retItem.Value = m(Params(i).ToString())
                     retList.Add(retItem)
                 Next i
+                m.Dispose()
             Next m
+            queryCollection.Dispose()
+            searcher.Dispose()
         Catch ex As Exception
 
         End Try
@@ -61,9 +67,13 @@ Public Class WMI
 
             ' Enumerate the instances of the class; the value of the last instance is returned
             Dim mo As ManagementObject
-            For Each mo In objClass.GetInstances()
+            Dim Instances As ManagementObjectCollection = objClass.GetInstances()
+            For Each mo In Instances
                 RetVal = CLng(mo(Name))
+                mo.Dispose()
             Next
+            Instances.Dispose()
+            objClass.Dispose()
         Catch
         End Try
         Return RetVal
@@ -93,9 +103,13 @@ Public Class WMI
 
             ' Enumerate the instances of the class; the value of the last instance is returned
             Dim mo As ManagementObject
-            For Each mo In objClass.GetInstances()
+            Dim Instances As ManagementObjectCollection = objClass.GetInstances()
+            For Each mo In Instances
                 RetVal = CLng(mo(Name))
+                mo.Dispose()
             Next
+            Instances.Dispose()
+            objClass.Dispose()
         Catch
         End Try
         Return RetVal

@@ -94,7 +94,8 @@ Public Class Hardware
             ' GetInstances returns every instance of the class named in Prop. Each instance
             ' becomes one Hashtable, and this enumeration order is kept through to the
             ' returned lists.
-            For Each InfoItem As Management.ManagementObject In key.GetInstances
+            Dim Instances As ManagementObjectCollection = key.GetInstances
+            For Each InfoItem As Management.ManagementObject In Instances
                 Dim hsMap As New Hashtable(StringComparer.OrdinalIgnoreCase)
                 For Each InfoSubItem As Object In InfoItem.Properties
                     ' Each property is stored under its exact WMI name, and a null value is
@@ -104,7 +105,10 @@ Public Class Hardware
                     hsMap.Add(InfoSubItem.Name, InfoItem(InfoSubItem.Name))
                 Next
                 lstPropOut.Add(hsMap)
+                InfoItem.Dispose()
             Next
+            Instances.Dispose()
+            key.Dispose()
         Catch
         End Try
         Return lstPropOut

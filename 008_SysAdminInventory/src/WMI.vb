@@ -23,7 +23,10 @@ Public Class WMI
                 Next
 
                 Result.Add(ht)
+                m.Dispose()
             Next
+            moc.Dispose()
+            o.Dispose()
 
         Catch ex As Exception
 

@@ -1,7 +1,9 @@
 ' Stand-in for System.Management's query types (ManagementClass, QualifierDataCollection,
 ' ManagementObjectSearcher, SelectQuery, ManagementObjectCollection, ManagementObject, PropertyData):
 ' the instances of a Win32 class on a remote Windows computer, read from the computer's data file.
+' Dispose, which releases WMI handles on Windows, has nothing to release here.
 Public Class ManagementClass
+    Implements IDisposable
     Private ReadOnly _Scope As ManagementScope
     Private ReadOnly _ClassName As String
     Public Property Options As ObjectGetOptions
@@ -24,6 +26,9 @@ Public Class ManagementClass
     Public Function GetInstances() As ManagementObjectCollection
         Return New ManagementObjectCollection(WmiData.Instances(_Scope.Computer(), _ClassName, Nothing))
     End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+    End Sub
 End Class
 
 Public Class QualifierDataCollection
@@ -45,6 +50,7 @@ Public Class SelectQuery
 End Class
 
 Public Class ManagementObjectSearcher
+    Implements IDisposable
     Private ReadOnly _Scope As ManagementScope
     Private ReadOnly _Query As SelectQuery
 
@@ -56,10 +62,13 @@ Public Class ManagementObjectSearcher
     Public Function [Get]() As ManagementObjectCollection
         Return New ManagementObjectCollection(WmiData.Instances(_Scope.Computer(), _Query.ClassName, _Query.PropertyNames))
     End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+    End Sub
 End Class
 
 Public Class ManagementObjectCollection
-    Implements IEnumerable
+    Implements IEnumerable, IDisposable
 
     Private ReadOnly _Items As List(Of ManagementObject)
 
@@ -70,9 +79,13 @@ Public Class ManagementObjectCollection
     Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
         Return _Items.GetEnumerator()
     End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+    End Sub
 End Class
 
 Public Class ManagementObject
+    Implements IDisposable
     Public ReadOnly Property Properties As New List(Of PropertyData)
 
     ' As in WMI, property names are not case-sensitive and an unknown name throws.
@@ -83,6 +96,9 @@ Public Class ManagementObject
             Return p.Value
         End Get
     End Property
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+    End Sub
 End Class
 
 Public Class PropertyData
