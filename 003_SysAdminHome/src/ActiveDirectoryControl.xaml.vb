@@ -32,8 +32,9 @@ Public Class ActiveDirectoryControl
 
     Private Function Ping() As PingReply
         Try
-            Dim oPing As New Ping
-            Return oPing.Send(_DomainName)
+            Using oPing As New Ping
+                Return oPing.Send(_DomainName)
+            End Using
         Catch
         End Try
     End Function
