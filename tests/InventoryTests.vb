@@ -90,6 +90,15 @@ Public Class InventoryTests
     End Sub
 
     <Fact>
+    Public Sub InventoryDBSaveToALockedFileThrows()
+        Dim db As New InventoryDB(Of List(Of SoftwareListItem))
+        db.Init("corp", "PC1", "software")
+        Using lock As New FileStream(Path.Combine(Root, "Inventory", "corp", "PC1", "software.xml"), FileMode.Create, FileAccess.Write, FileShare.None)
+            Assert.Throws(Of IOException)(Sub() db.Save(New List(Of SoftwareListItem)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub InventoryDBInitWithAPathOfItsOwnStoresThereWithoutInventoryFolder()
         Dim own As String = Path.Combine(Root, "own")
         Dim db As New InventoryDB(Of List(Of List(Of HardwareListItem)))

@@ -90,7 +90,7 @@ Public Class InventoryDB(Of T As New)
                 xmlSerialize.Serialize(oStream, Settings)
             End Using
         Catch ex As Exception
-
+            Throw
         End Try
     End Sub
 

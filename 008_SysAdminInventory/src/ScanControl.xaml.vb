@@ -132,25 +132,30 @@ Partial Public Class ScanControl
                     ' and then software.
                     reply = Await CheckGetWMIConnection(lstComputers(i).ComputerName)
                     If reply Then
-                        'задаем текст статуса
-                        lstComputers(i).Status = My.Resources.InventoryResource.ScanningHardwareLabel
-                        Await TaskEx.Delay(10)
+                        Try
+                            'задаем текст статуса
+                            lstComputers(i).Status = My.Resources.InventoryResource.ScanningHardwareLabel
+                            Await TaskEx.Delay(10)
 
-                        ' The scans run on pool threads so the window keeps responding.
-                        Await TaskEx.Run(Sub() inventory.ScanHardware(_DomainName, lstComputers(i).ComputerName))
-                        Await TaskEx.Delay(10) 'патч для обхода открытого DOM объекта
+                            ' The scans run on pool threads so the window keeps responding.
+                            Await TaskEx.Run(Sub() inventory.ScanHardware(_DomainName, lstComputers(i).ComputerName))
+                            Await TaskEx.Delay(10) 'патч для обхода открытого DOM объекта
 
 
-                        lstComputers(i).Status = My.Resources.InventoryResource.ScanningSoftwareLabel
-                        Await TaskEx.Run(Sub() inventory.ScanSoftware(_DomainName, lstComputers(i).ComputerName))
-                        Await TaskEx.Delay(10) 'патч для обхода открытого DOM объекта
+                            lstComputers(i).Status = My.Resources.InventoryResource.ScanningSoftwareLabel
+                            Await TaskEx.Run(Sub() inventory.ScanSoftware(_DomainName, lstComputers(i).ComputerName))
+                            Await TaskEx.Delay(10) 'патч для обхода открытого DOM объекта
 
-                        lstComputers(i).Status = My.Resources.InventoryResource.ScanCompletedLabel
-                        ' Evaluates to exactly 1, so MyTimeVar is a one-second pause.
-                        Dim nSecondsTIME = 1 + (0 * 1 / 1000000.0#)
-                        Dim MyTimeVar As New TimeSpan(0, 0, CInt(nSecondsTIME))
-                        lstComputers(i).LastVerify = DateTime.Now.ToString("g")
-                        Await TaskEx.Run(Sub() ext.Delay(MyTimeVar))
+                            lstComputers(i).Status = My.Resources.InventoryResource.ScanCompletedLabel
+                            ' Evaluates to exactly 1, so MyTimeVar is a one-second pause.
+                            Dim nSecondsTIME = 1 + (0 * 1 / 1000000.0#)
+                            Dim MyTimeVar As New TimeSpan(0, 0, CInt(nSecondsTIME))
+                            lstComputers(i).LastVerify = DateTime.Now.ToString("g")
+                            Await TaskEx.Run(Sub() ext.Delay(MyTimeVar))
+                        Catch ex As Exception
+                            ' A scan that fails, e.g. a category that cannot be stored, leaves its error on the row.
+                            lstComputers(i).Status = ex.Message
+                        End Try
 
                     Else
                         'задаем текст статуса
