@@ -110,6 +110,23 @@ Public Class InventoryTests
     End Sub
 
     <Fact>
+    Public Sub ScanWithAPathOfItsOwnStoresThere()
+        Dim pc = <computer name="PC1">
+                     <class name="Win32_PhysicalMemory"><instance><property name="Caption">DIMM 0</property></instance></class>
+                     <class name="Win32_Product"><instance><property name="Caption">Office</property><property name="Vendor">Contoso</property>
+                         <property name="Version">1.0</property><property name="InstallDate">20200131</property></instance></class>
+                 </computer>
+        pc.Save(Path.Combine(Root, "wmi", "PC1.xml"))
+        Dim own As String = Path.Combine(Root, "own")
+        Dim inv As New Inventory.Inventory
+        inv.ScanHardware("corp", "PC1", own)
+        inv.ScanSoftware("corp", "PC1", own)
+        Assert.True(File.Exists(Path.Combine(own, "corp", "PC1", "memory.xml")))
+        Assert.True(File.Exists(Path.Combine(own, "corp", "PC1", "software.xml")))
+        Assert.False(Directory.Exists(Path.Combine(Root, "Inventory")))
+    End Sub
+
+    <Fact>
     Public Sub ListGivesStoredComputersWithLastScanTimeAndTheDomains()
         SaveHardware("corp", "PC1", "bios", "BIOS 1")
         SaveHardware("corp", "PC2", "bios", "BIOS 2")

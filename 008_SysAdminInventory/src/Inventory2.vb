@@ -55,7 +55,7 @@ Public Class Inventory2
         If listprop.Count > 0 Then
             Dim db As New InventoryDB(Of List(Of List(Of HardwareListItem)))
 
-            db.Init(_DomainName, _ComputerName, PropertyName)
+            If _Path Is Nothing Then db.Init(_DomainName, _ComputerName, PropertyName) Else db.Init(_DomainName, _ComputerName, _Path, PropertyName)
             db.Save(listprop)
         End If
     End Sub
@@ -69,7 +69,7 @@ Public Class Inventory2
         ' Nothing is saved when WMI returns no software, which keeps any earlier result.
         If Result.Count > 0 Then
             Dim db As New InventoryDB(Of List(Of SoftwareListItem))
-            db.Init(_DomainName, _ComputerName, "software")
+            If _Path Is Nothing Then db.Init(_DomainName, _ComputerName, "software") Else db.Init(_DomainName, _ComputerName, _Path, "software")
             db.Save(Result)
         End If
     End Sub
