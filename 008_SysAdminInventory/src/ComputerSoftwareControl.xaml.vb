@@ -47,8 +47,8 @@ Public Partial Class ComputerSoftwareControl
     End Sub
 
     Protected Sub CallbackMethod(ByVal ar As IAsyncResult)
-        ' Any exception from Scan or from the UI update is swallowed, and the grid keeps its
-        ' previous contents.
+        ' An exception from Scan or from the UI update is shown, and the grid keeps its previous
+        ' contents.
         Try
             Dim result As System.Runtime.Remoting.Messaging.AsyncResult
             Dim oAsyncMethodHandler As AsyncMethodHandler
@@ -58,7 +58,7 @@ Public Partial Class ComputerSoftwareControl
             Dim returnValue As List(Of SoftwareListItem) = oAsyncMethodHandler.EndInvoke(ar)
             UpdateUI(returnValue)
         Catch ex As Exception
-
+            Dispatcher.BeginInvoke(Sub() Notification.Show(ex.Message, NotificationControl.Statuses.Errors))
         End Try
     End Sub
 

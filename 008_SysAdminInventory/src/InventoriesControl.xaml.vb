@@ -122,7 +122,7 @@ Public Class InventoriesControl
 
     ''' <summary>
     ''' Runs on the worker thread. EndInvoke rethrows any exception raised by Search; it is caught
-    ''' here and UpdateUI is then not called.
+    ''' here, UpdateUI is then not called and the error replaces the loading notice.
     ''' </summary>
     Protected Sub CallbackMethod(ar As IAsyncResult)
         Try
@@ -132,8 +132,8 @@ Public Class InventoriesControl
             Dim result As List(Of InventoryListItem) = caller.EndInvoke(ar)
 
             UpdateUI(result)
-        Catch
-
+        Catch ex As Exception
+            Dispatcher.BeginInvoke(Sub() Notification.Show(ex.Message, NotificationControl.Statuses.Errors))
         End Try
     End Sub
 
