@@ -16,6 +16,13 @@ Public Partial Class SettingsControl
     End Sub
 
     Private Sub SaveChangesButton_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles SaveChangesButton.Click
+        ' A number field left empty or holding text stops the save before any setting changes.
+        For Each box In {ManagementPage.txtGeneralSearchSizeLimit, ManagementPage.txtManagementComputersPerfomanceMonitorTimerInterval, ManagementPage.txtManagementCacheTimerInterval, DisplayPage.txtNotificationShowInterval}
+            If Not IsNumeric(box.Text) Then
+                Notification.Show("Enter a number in each number field.", NotificationControl.Statuses.Warning)
+                Exit Sub
+            End If
+        Next
         ActiveDirectory.Settings.SearchSizeLimit = CInt(ManagementPage.txtGeneralSearchSizeLimit.Text)
         Management.Settings.ComputersPerfomanceMonitorTimerInterval = CInt(ManagementPage.txtManagementComputersPerfomanceMonitorTimerInterval.Text)
         Management.Settings.ManagementCacheTimerInterval = CInt(ManagementPage.txtManagementCacheTimerInterval.Text)
