@@ -217,7 +217,8 @@ Public Class InventoryOverviewControl
         Hardware2(hard, "printer")
 
         If lstHardware.Count > 0 Then
-            Dispatcher.BeginInvoke(Sub() DataGridHardware.ItemsSource = (From t In lstHardware Order By t.ComputerName, t.Type))
+            Dim rows = lstHardware ' this verify's list: a later verify fills a new one
+            Dispatcher.BeginInvoke(Sub() DataGridHardware.ItemsSource = (From t In rows Order By t.ComputerName, t.Type))
             Dispatcher.BeginInvoke(Sub() SysAdmin.Controls.modGlobal.Notification.Hide())
         Else
             Dispatcher.BeginInvoke(Sub() SysAdmin.Controls.modGlobal.Notification.Show(My.Resources.InventoryResource.VerifyHardwareNotFound, SysAdmin.Controls.NotificationControl.Statuses.Good))

@@ -174,11 +174,11 @@ Partial Public Class ScanControl
                 Await TaskEx.Delay(10)
             End If
 
-            ' nn is an Integer, so each sum is rounded, e.g. 66 + 33.33 for three computers gives
-            ' 66. An empty list never enters the loop, so Count is never zero here.
+            ' The share of the rows done so far, rounded once, so the last row gives exactly 100.
+            ' An empty list never enters the loop, so Count is never zero here.
             nn = hfProgress(StackPanel1)
             p = 100 / lstComputers.Count
-            nn = nn + p
+            nn = p * (i + 1)
             hfSetProgress(nn)
         Next
 
