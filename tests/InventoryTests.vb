@@ -107,6 +107,15 @@ Public Class InventoryTests
     End Sub
 
     <Fact>
+    Public Sub InventoryDBSaveToALockedFileThrows()
+        Dim db As New InventoryDB(Of List(Of SoftwareListItem))
+        db.Init("corp", "PC1", "software")
+        Using lock As New FileStream(Path.Combine(Root, "Inventory", "corp", "PC1", "software.xml"), FileMode.Create, FileAccess.Write, FileShare.None)
+            Assert.Throws(Of IOException)(Sub() db.Save(New List(Of SoftwareListItem)))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub InventoryDBInitWithAPathOfItsOwnStoresThereWithoutInventoryFolder()
         Dim own As String = Path.Combine(Root, "own")
         Dim db As New InventoryDB(Of List(Of List(Of HardwareListItem)))
@@ -115,6 +124,23 @@ Public Class InventoryTests
         Assert.True(File.Exists(Path.Combine(own, "corp", "PC1", "memory.xml")))
         Assert.False(Directory.Exists(Path.Combine(Root, "Inventory")))
         Assert.Equal({"DIMM 0", "Physical memory", "4096"}, db.Load().Single().Select(Function(p) CStr(p.Value)))
+    End Sub
+
+    <Fact>
+    Public Sub ScanWithAPathOfItsOwnStoresThere()
+        Dim pc = <computer name="PC1">
+                     <class name="Win32_PhysicalMemory"><instance><property name="Caption">DIMM 0</property></instance></class>
+                     <class name="Win32_Product"><instance><property name="Caption">Office</property><property name="Vendor">Contoso</property>
+                         <property name="Version">1.0</property><property name="InstallDate">20200131</property></instance></class>
+                 </computer>
+        pc.Save(Path.Combine(Root, "wmi", "PC1.xml"))
+        Dim own As String = Path.Combine(Root, "own")
+        Dim inv As New Inventory.Inventory
+        inv.ScanHardware("corp", "PC1", own)
+        inv.ScanSoftware("corp", "PC1", own)
+        Assert.True(File.Exists(Path.Combine(own, "corp", "PC1", "memory.xml")))
+        Assert.True(File.Exists(Path.Combine(own, "corp", "PC1", "software.xml")))
+        Assert.False(Directory.Exists(Path.Combine(Root, "Inventory")))
     End Sub
 
     <Fact>
