@@ -17,7 +17,7 @@ Public Class ReportsTests
 
     ' Objects in no name order: computers (uAC 4098 = disabled; primaryGroupID 516 = domain controller), groups
     ' (groupType: global, domain local and universal security; global and universal distribution), users
-    ' (uAC 514 = disabled, 528 = locked, 66048 = password never expires; pwdLastSet 0 = must change).
+    ' (uAC 514 = disabled, 66048 = password never expires; lockoutTime non-zero = locked; pwdLastSet 0 = must change).
     Private Shared ReadOnly Objects As String() = {
         "WS2|Computer|userAccountControl: 4098|operatingSystem: Windows 10 Pro|primaryGroupID: 515",
         "SRV1|Computer|userAccountControl: 4096|operatingSystem: Windows Server 2016 Standard|primaryGroupID: 515",
@@ -26,8 +26,8 @@ Public Class ReportsTests
         "Staff|Group|groupType: -2147483646", "Printing|Group|groupType: -2147483644", "Admins|Group|groupType: -2147483640",
         "News|Group|groupType: 2", "All Staff|Group|groupType: 8",
         "Eve|Person|userAccountControl: 512|pwdLastSet: 0", "Dan|Person|userAccountControl: 66048|pwdLastSet: 1",
-        "Cid|Person|userAccountControl: 528|pwdLastSet: 1", "Bob|Person|userAccountControl: 514|pwdLastSet: 1",
-        "Ann|Person|userAccountControl: 512|pwdLastSet: 1"}
+        "Cid|Person|userAccountControl: 512|lockoutTime: 132000000000000000|pwdLastSet: 1", "Bob|Person|userAccountControl: 514|pwdLastSet: 1",
+        "Ann|Person|userAccountControl: 512|lockoutTime: 0|pwdLastSet: 1"}
 
     Public Sub New()
         Dim ldif As String = "version: 1" & vbLf & vbLf & "dn: DC=corp,DC=test" & vbLf & "objectClass: domainDNS" & vbLf

@@ -125,7 +125,7 @@ Public Class LockedUsersReport
         Dim l As New List(Of UserItem)
 
         ' Create Report method
-        l = ADT(Of UserItem).List(DomainName, "(&(objectCategory=User)(userAccountControl:1.2.840.113556.1.4.803:=16))", "CN", "user")
+        l = ADT(Of UserItem).List(DomainName, "(&(objectCategory=User)(lockoutTime>=1))", "CN", "user")
 
         _ResultDescription = Description & " " & DomainName
         _Status = ReportStatuses.Success
