@@ -75,6 +75,18 @@ Public Class InventoryTests
     End Sub
 
     <Fact>
+    Public Sub ScanSoftwareStoresAProductThatReportsNoInstallDate()
+        Dim pc = <computer name="PC1"><class name="Win32_Product"><instance>
+                     <property name="Caption">Office</property><property name="Vendor">Contoso</property>
+                     <property name="Version">1.0</property><property name="InstallDate"/>
+                 </instance></class></computer>
+        pc.Save(Path.Combine(Root, "wmi", "PC1.xml"))
+        Call New Inventory.Inventory().ScanSoftware("corp", "PC1")
+        Dim sw = Stored(Of List(Of SoftwareListItem))("software").Single()
+        Assert.Equal({"Office", "Contoso", "1.0", Nothing}, {sw.Name, sw.Publisher, sw.Version, sw.InstallDate})
+    End Sub
+
+    <Fact>
     Public Sub InventoryDBStoresUnderThePathOf009sSettingsAndLoadsItBack()
         Assert.Equal(Root, New Inventory.Settings().InventoryPath)
         Dim db As New InventoryDB(Of List(Of SoftwareListItem))

@@ -85,7 +85,7 @@ Public Class ReportsTests
         Next
     End Sub
 
-    ' PC1 has one device of each class, named after its class, and three programs.
+    ' PC1 has one device of each class, named after its class, and four programs, Beta with no install date.
     Private Sub WritePC1()
         Dim pc = <computer name="PC1"/>
         For Each cls In {"CDROMDrive", "DesktopMonitor", "DiskDrive", "IDEController", "Keyboard", "PhysicalMemory", "MotherboardDevice",
@@ -104,6 +104,7 @@ Public Class ReportsTests
                              <property name="InstallDate">20200102</property>
                          </instance>)
         Next
+        products.Add(<instance><property name="Caption">Beta</property><property name="Version">2.0</property><property name="Vendor">V</property><property name="InstallDate"/></instance>)
         pc.Add(products)
         pc.Save(Path.Combine(_Dir, "PC1.xml"))
     End Sub
@@ -128,8 +129,9 @@ Public Class ReportsTests
         WritePC1()
         Dim report As New SoftwareComputersReport
         Dim rows = Run(report, "PC1." & Domain).Cast(Of SoftwareListItem).ToList()
-        Assert.Equal({"Alpha 1.0", "Zip 10.0", "Zip 9.0"}, rows.Select(Function(r) r.Name & " " & r.Version))
+        Assert.Equal({"Alpha 1.0", "Beta 2.0", "Zip 10.0", "Zip 9.0"}, rows.Select(Function(r) r.Name & " " & r.Version))
         Assert.Equal(New Date(2020, 1, 2).ToShortDateString, rows(0).InstallDate)
+        Assert.Null(rows(1).InstallDate)
         Assert.Equal("V", rows(0).Publisher)
         Assert.Equal(Extended.Reports.ReportStatuses.OK, report.Status)
 

@@ -60,7 +60,7 @@ Public Class Computers
             oSoftwareListItem.Publisher = WMIItemsCollection(i)("Vendor")
             oSoftwareListItem.Version = WMIItemsCollection(i)("Version")
             Dim ShortDate As String = WMIItemsCollection(i)("InstallDate")
-            oSoftwareListItem.InstallDate = New Date(ShortDate.Substring(0, 4), ShortDate.Substring(4, 2), ShortDate.Substring(6, 2)).ToShortDateString
+            If Not IsNothing(ShortDate) Then oSoftwareListItem.InstallDate = New Date(ShortDate.Substring(0, 4), ShortDate.Substring(4, 2), ShortDate.Substring(6, 2)).ToShortDateString
             ReturnCollection.Add(oSoftwareListItem)
         Next
         Return ReturnCollection

@@ -63,9 +63,9 @@ Public Class Software
                 _TmpItem.Publisher = _Data(I).Item("Vendor")
                 _TmpItem.Version = _Data(I).Item("Version")
                 Dim strDate As String = _Data(I).Item("InstallDate")
-                ' InstallDate is read as yyyyMMdd: year, then month, then day. A shorter or
-                ' missing value throws to the caller.
-                _TmpItem.InstallDate = New Date(strDate.Substring(0, 4), strDate.Substring(4, 2), strDate.Substring(6, 2)).ToShortDateString
+                ' InstallDate is read as yyyyMMdd: year, then month, then day. A missing value
+                ' leaves it empty; a shorter one throws to the caller.
+                If Not IsNothing(strDate) Then _TmpItem.InstallDate = New Date(strDate.Substring(0, 4), strDate.Substring(4, 2), strDate.Substring(6, 2)).ToShortDateString
 
                 _ItemList.Add(_TmpItem)
             End If

@@ -3,7 +3,7 @@ Public Class SoftwareListItem
     Property Version As String
     Property Publisher As String
     ''' <summary>
-    ''' Display text: List leaves it empty, and ListWMI fills it with a culture short date.
+    ''' Display text: List leaves it empty, and ListWMI fills it with a culture short date when WMI reports one.
     ''' </summary>
     Property InstallDate As String
 End Class
