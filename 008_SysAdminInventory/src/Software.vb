@@ -11,7 +11,7 @@ Public Class Software
             Dim regKey As RegistryKey
             ' The remote name is computer dot domain, for example PC1.CORP.
             regKey = RegistryKey.OpenRemoteBaseKey(RegistryHive.LocalMachine, ComputerName & "." & DomainName)
-            regKey = regKey.OpenSubKey("Software", True)
+            regKey = regKey.OpenSubKey("Software")
             ' OpenSubKey returns Nothing for a missing key. The exception that follows is caught,
             ' and the items gathered so far are returned.
             regKey = regKey.OpenSubKey("Microsoft")
