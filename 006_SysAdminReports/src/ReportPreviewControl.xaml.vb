@@ -82,8 +82,10 @@ Public Partial Class ReportPreviewControl
             ReportViewer1.RefreshReport()
             ReportViewer1.SetDisplayMode(DisplayMode.PrintLayout)
             ReportViewer1.ZoomMode = ZoomMode.PageWidth
+            btnPrint.IsEnabled = True
         Catch ex As Exception
-
+            Controls.Notification.Show(My.Resources.Resource.ErrorMessage, Controls.NotificationControl.Statuses.Err)
+            Exit Sub
         End Try
         Controls.Notification.Hide()
     End Sub
@@ -102,7 +104,10 @@ Public Partial Class ReportPreviewControl
             Dim caller As AsyncMethodHandler = result.AsyncDelegate
             Dim Lst As System.Collections.IList = caller.EndInvoke(ar)
             UpdateUI(Lst)
-        Catch : End Try
+        Catch
+            Dispatcher.BeginInvoke(Sub() Controls.Notification.Show(My.Resources.Resource.ErrorMessage, Controls.NotificationControl.Statuses.Err))
+            Dispatcher.BeginInvoke(Sub() Cursor = Windows.Input.Cursors.Arrow)
+        End Try
     End Sub
     Public Delegate Sub UpdateUIHandler(ByVal Result As System.Collections.IList)
 
@@ -115,8 +120,6 @@ Public Partial Class ReportPreviewControl
     Sub UpdateUIIndicators(ByVal Result As System.Collections.IList)
         If rli.Status = Extended.Reports.ReportStatuses.OK Then
             View(rli.Name, rli.ResultDescription, Result, rli.Template)
-            Controls.Notification.Hide()
-            btnPrint.IsEnabled = True
         Else
             Controls.Notification.Show(My.Resources.Resource.ErrorMessage, Controls.NotificationControl.Statuses.Err)
         End If
