@@ -64,12 +64,13 @@ Public Class ReportsControl
 #Region "Events"
     Private Sub NavigateControl1_Selected(item As String) Handles NavigateControl1.Selected
         Dim domainItem As ActiveDirectory.DomainListItem = lbDomains.SelectedItem
-        _Domain = domainItem.Name
+        If Not IsNothing(domainItem) Then _Domain = domainItem.Name
         List()
     End Sub
 
     Private Sub lbDomains_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles lbDomains.SelectionChanged
         Dim item As ActiveDirectory.DomainListItem = lbDomains.SelectedItem
+        If IsNothing(item) Then Exit Sub
         _Domain = item.Name
         List()
     End Sub
