@@ -60,7 +60,7 @@ Public Class Computers
             oSoftwareListItem.Publisher = WMIItemsCollection(i)("Vendor")
             oSoftwareListItem.Version = WMIItemsCollection(i)("Version")
             Dim ShortDate As String = WMIItemsCollection(i)("InstallDate")
-            oSoftwareListItem.InstallDate = New Date(ShortDate.Substring(0, 4), ShortDate.Substring(4, 2), ShortDate.Substring(6, 2)).ToShortDateString
+            If Not IsNothing(ShortDate) Then oSoftwareListItem.InstallDate = New Date(ShortDate.Substring(0, 4), ShortDate.Substring(4, 2), ShortDate.Substring(6, 2)).ToShortDateString
             ReturnCollection.Add(oSoftwareListItem)
         Next
         Return ReturnCollection
@@ -68,19 +68,20 @@ Public Class Computers
     Public Function SoftwareList(ByVal ComputerName As String) As System.Collections.Generic.List(Of SoftwareListItem)
         Dim ReturnCollection As New System.Collections.Generic.List(Of SoftwareListItem)
         Try
-            Dim RegKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.RegistryKey.OpenRemoteBaseKey(Microsoft.Win32.RegistryHive.LocalMachine, ComputerName).OpenSubKey("Software", True).OpenSubKey("Microsoft").OpenSubKey("Windows").OpenSubKey("CurrentVersion").OpenSubKey("Uninstall")
-            For i = 0 To RegKey.GetSubKeyNames.Length - 1
-                Dim RegKeySub As Microsoft.Win32.RegistryKey = RegKey.OpenSubKey(RegKey.GetSubKeyNames()(i))
-                Dim oSoftwareListItem As New SoftwareListItem
-                oSoftwareListItem.Name = RegKeySub.GetValue("DisplayName")
-                oSoftwareListItem.Version = RegKeySub.GetValue("DisplayVersion")
-                oSoftwareListItem.Publisher = RegKeySub.GetValue("Publisher")
-                If oSoftwareListItem.Name <> "" Then
-                    ReturnCollection.Add(oSoftwareListItem)
-                End If
-                RegKeySub.Close()
-            Next
-            RegKey.Close()
+            Using BaseKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.RegistryKey.OpenRemoteBaseKey(Microsoft.Win32.RegistryHive.LocalMachine, ComputerName),
+                  RegKey As Microsoft.Win32.RegistryKey = BaseKey.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Uninstall")
+                For i = 0 To RegKey.GetSubKeyNames.Length - 1
+                    Dim RegKeySub As Microsoft.Win32.RegistryKey = RegKey.OpenSubKey(RegKey.GetSubKeyNames()(i))
+                    Dim oSoftwareListItem As New SoftwareListItem
+                    oSoftwareListItem.Name = RegKeySub.GetValue("DisplayName")
+                    oSoftwareListItem.Version = RegKeySub.GetValue("DisplayVersion")
+                    oSoftwareListItem.Publisher = RegKeySub.GetValue("Publisher")
+                    If oSoftwareListItem.Name <> "" Then
+                        ReturnCollection.Add(oSoftwareListItem)
+                    End If
+                    RegKeySub.Close()
+                Next
+            End Using
         Catch
             Return Nothing
         End Try
