@@ -68,20 +68,19 @@ Public Class Computers
     Public Function SoftwareList(ByVal ComputerName As String) As System.Collections.Generic.List(Of SoftwareListItem)
         Dim ReturnCollection As New System.Collections.Generic.List(Of SoftwareListItem)
         Try
-            Using BaseKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.RegistryKey.OpenRemoteBaseKey(Microsoft.Win32.RegistryHive.LocalMachine, ComputerName),
-                  RegKey As Microsoft.Win32.RegistryKey = BaseKey.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Uninstall")
-                For i = 0 To RegKey.GetSubKeyNames.Length - 1
-                    Dim RegKeySub As Microsoft.Win32.RegistryKey = RegKey.OpenSubKey(RegKey.GetSubKeyNames()(i))
-                    Dim oSoftwareListItem As New SoftwareListItem
-                    oSoftwareListItem.Name = RegKeySub.GetValue("DisplayName")
-                    oSoftwareListItem.Version = RegKeySub.GetValue("DisplayVersion")
-                    oSoftwareListItem.Publisher = RegKeySub.GetValue("Publisher")
-                    If oSoftwareListItem.Name <> "" Then
-                        ReturnCollection.Add(oSoftwareListItem)
-                    End If
-                    RegKeySub.Close()
-                Next
-            End Using
+            Dim RegKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.RegistryKey.OpenRemoteBaseKey(Microsoft.Win32.RegistryHive.LocalMachine, ComputerName).OpenSubKey("Software").OpenSubKey("Microsoft").OpenSubKey("Windows").OpenSubKey("CurrentVersion").OpenSubKey("Uninstall")
+            For i = 0 To RegKey.GetSubKeyNames.Length - 1
+                Dim RegKeySub As Microsoft.Win32.RegistryKey = RegKey.OpenSubKey(RegKey.GetSubKeyNames()(i))
+                Dim oSoftwareListItem As New SoftwareListItem
+                oSoftwareListItem.Name = RegKeySub.GetValue("DisplayName")
+                oSoftwareListItem.Version = RegKeySub.GetValue("DisplayVersion")
+                oSoftwareListItem.Publisher = RegKeySub.GetValue("Publisher")
+                If oSoftwareListItem.Name <> "" Then
+                    ReturnCollection.Add(oSoftwareListItem)
+                End If
+                RegKeySub.Close()
+            Next
+            RegKey.Close()
         Catch
             Return Nothing
         End Try

@@ -8,27 +8,33 @@ Public Class Software
         Dim _ItemList As New List(Of SoftwareListItem)
 
         Try
+            Dim regKey As RegistryKey
             ' The remote name is computer dot domain, for example PC1.CORP.
+            regKey = RegistryKey.OpenRemoteBaseKey(RegistryHive.LocalMachine, ComputerName & "." & DomainName)
+            regKey = regKey.OpenSubKey("Software")
             ' OpenSubKey returns Nothing for a missing key. The exception that follows is caught,
             ' and the items gathered so far are returned.
-            Using baseKey As RegistryKey = RegistryKey.OpenRemoteBaseKey(RegistryHive.LocalMachine, ComputerName & "." & DomainName),
-                  regKey As RegistryKey = baseKey.OpenSubKey("Software\Microsoft\Windows\CurrentVersion\Uninstall")
-                For I = 0 To regKey.GetSubKeyNames.Length - 1
-                    Dim tmpRegKey As RegistryKey = regKey.OpenSubKey(regKey.GetSubKeyNames(I))
-                    Dim _TmpListItem As New SoftwareListItem
-                    _TmpListItem.Name = tmpRegKey.GetValue("DisplayName")
-                    _TmpListItem.Version = tmpRegKey.GetValue("DisplayVersion")
-                    _TmpListItem.Publisher = tmpRegKey.GetValue("Publisher")
+            regKey = regKey.OpenSubKey("Microsoft")
+            regKey = regKey.OpenSubKey("Windows")
+            regKey = regKey.OpenSubKey("CurrentVersion")
+            regKey = regKey.OpenSubKey("Uninstall")
+            For I = 0 To regKey.GetSubKeyNames.Length - 1
+                Dim tmpRegKey As RegistryKey = regKey.OpenSubKey(regKey.GetSubKeyNames(I))
+                Dim _TmpListItem As New SoftwareListItem
+                _TmpListItem.Name = tmpRegKey.GetValue("DisplayName")
+                _TmpListItem.Version = tmpRegKey.GetValue("DisplayVersion")
+                _TmpListItem.Publisher = tmpRegKey.GetValue("Publisher")
 
-                    ' In Visual Basic, Nothing equals an empty string, so entries without a
-                    ' DisplayName are skipped.
-                    If _TmpListItem.Name <> "" Then
-                        _ItemList.Add(_TmpListItem)
-                    End If
+                ' In Visual Basic, Nothing equals an empty string, so entries without a
+                ' DisplayName are skipped.
+                If _TmpListItem.Name <> "" Then
+                    _ItemList.Add(_TmpListItem)
+                End If
 
-                    tmpRegKey.Close()
-                Next
-            End Using
+                tmpRegKey.Close()
+            Next
+
+            regKey.Close()
         Catch
 
         End Try
