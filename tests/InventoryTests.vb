@@ -52,7 +52,7 @@ Public Class InventoryTests
                      <class name="Win32_Product"><instance>
                          <property name="Caption">Office</property><property name="Vendor">Contoso</property>
                          <property name="Version">1.0</property><property name="InstallDate">20200131</property>
-                     </instance></class>
+                     </instance><instance><property name="Caption">Viewer</property><property name="Vendor"/><property name="Version"/><property name="InstallDate"/></instance></class>
                  </computer>
         pc.Save(Path.Combine(Root, "wmi", "PC1.xml"))
         SaveHardware("corp", "PC1", "cdrom", "Old drive")
@@ -70,8 +70,9 @@ Public Class InventoryTests
         Assert.Equal("Old drive", Stored(Of List(Of List(Of HardwareListItem)))("cdrom").Single()(0).Value)
         Assert.False(File.Exists(Path.Combine(Root, "Inventory", "corp", "PC1", "usb.xml")))
         Assert.False(Directory.Exists(Path.Combine(Root, "Inventory", "corp", "PC9")))
-        Dim sw = Stored(Of List(Of SoftwareListItem))("software").Single()
-        Assert.Equal({"Office", "Contoso", "1.0", New Date(2020, 1, 31).ToShortDateString()}, {sw.Name, sw.Publisher, sw.Version, sw.InstallDate})
+        Dim sw = Stored(Of List(Of SoftwareListItem))("software")
+        Assert.Equal({"Office", "Contoso", "1.0", New Date(2020, 1, 31).ToShortDateString()}, {sw(0).Name, sw(0).Publisher, sw(0).Version, sw(0).InstallDate})
+        Assert.Equal({"Viewer", Nothing}, {sw(1).Name, sw(1).InstallDate})
     End Sub
 
     <Fact>
@@ -89,18 +90,6 @@ Public Class InventoryTests
         Assert.Equal("Disabled" & vbNewLine & "Enabled", video.Single(Function(p) p.Name = "Power Management Capabilities").Value)
         Assert.Equal("Graphics Accelerator" & vbNewLine & "3-D Accelerator", video.Single(Function(p) p.Name = "Accelerator Capabilities").Value)
         Assert.Equal("Idle", New Hardware("corp", "PC1").Properties("printer").Single().Single(Function(p) p.Name = "Printer State").Value)
-    End Sub
-
-    <Fact>
-    Public Sub ScanSoftwareStoresAProductThatReportsNoInstallDate()
-        Dim pc = <computer name="PC1"><class name="Win32_Product"><instance>
-                     <property name="Caption">Office</property><property name="Vendor">Contoso</property>
-                     <property name="Version">1.0</property><property name="InstallDate"/>
-                 </instance></class></computer>
-        pc.Save(Path.Combine(Root, "wmi", "PC1.xml"))
-        Call New Inventory.Inventory().ScanSoftware("corp", "PC1")
-        Dim sw = Stored(Of List(Of SoftwareListItem))("software").Single()
-        Assert.Equal({"Office", "Contoso", "1.0", Nothing}, {sw.Name, sw.Publisher, sw.Version, sw.InstallDate})
     End Sub
 
     <Fact>
