@@ -164,10 +164,19 @@ userAccountControl: 532480
         Assert.Equal(4L, ADT(Of ADTestItem).Count(Domain, "(objectCategory=person)"))
         Assert.Equal("Ann Lee", Names(ADT(Of ContainersListItem).ListMails, Function(x) x.Name))
         Dim props = ADT(Of ADTestItem).GetProperties(Domain, "LDAP://" & Ann)
-        Assert.Equal({Sales, News, "CN=Ann Lee"}, {props.MemberOf(0), props.MemberOf(1), props.DomainName})
+        Assert.Equal({Sales, News, Domain}, {props.MemberOf(0), props.MemberOf(1), props.DomainName})
         Dim c = New Containers().List()
         Assert.Equal("Builtin;Domain Controllers;Staff;Users", Names(c, Function(x) x.Name))
         Assert.Equal("builtinDomain;organizationalUnit;organizationalUnit;container", Names(c, Function(x) x.Type))
+    End Sub
+
+    <Fact>
+    Public Sub SearchFailuresReachTheCaller()
+        Assert.Throws(Of System.DirectoryServices.DirectoryServicesCOMException)(Function() ADT(Of ADTestItem).List("nowhere.test", "(cn=*)", "CN", "user"))
+        Assert.Throws(Of System.DirectoryServices.DirectoryServicesCOMException)(Function() ADT(Of ADTestItem).Count("nowhere.test", "(cn=*)"))
+        Assert.Throws(Of System.DirectoryServices.DirectoryServicesCOMException)(Function() ADT(Of ADTestItem).GetProperties(Domain, "LDAP://CN=Nobody,DC=corp,DC=test"))
+        Environment.SetEnvironmentVariable("SYSADMIN_AD_DATA", _file & ".none")
+        Assert.Throws(Of System.DirectoryServices.DirectoryServicesCOMException)(Function() ADT(Of ContainersListItem).ListMails)
     End Sub
 
     <Fact>

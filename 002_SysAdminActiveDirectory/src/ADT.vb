@@ -58,6 +58,7 @@ Public Class ADT(Of T As New)
                 c.Add(o)
             Next
         Catch ex As Exception
+            Throw
         End Try
 
         Return c
@@ -81,7 +82,7 @@ Public Class ADT(Of T As New)
                         Case "path"
                             pInfo.SetValue(o, GetDirectoryEntry(Path).Path.ToString, Nothing)
                         Case "domainname"
-                            pInfo.SetValue(o, GetDirectoryEntry(Path).Name.ToString, Nothing)
+                            pInfo.SetValue(o, DomainName, Nothing)
                         Case Else
                             Dim sValue = GetProperty(GetDirectoryEntry(Path), sAttributeName)
                             If pInfo.PropertyType.ToString = "System.Collections.Generic.List`1[System.String]" Then
@@ -103,6 +104,7 @@ Public Class ADT(Of T As New)
 
             Next
         Catch ex As Exception
+            Throw
         End Try
         Return o
     End Function
@@ -119,6 +121,7 @@ Public Class ADT(Of T As New)
             Dim srcList As SearchResultCollection = searcher.FindAll()
             _count = srcList.Count
         Catch ex As Exception
+            Throw
         End Try
         Return _count
     End Function
@@ -159,6 +162,7 @@ Public Class ADT(Of T As New)
                 c.Add(o)
             Next
         Catch ex As Exception
+            Throw
         End Try
         Return c
     End Function
