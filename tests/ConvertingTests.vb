@@ -11,6 +11,8 @@ Public Class ConvertingTests
         Assert.Equal("0A FF", Converting.FromProperty(New Byte() {10, 255}, Converting.fromObj.Registry))
         Assert.Equal("a;b", Converting.FromProperty(New String() {"a", "b"}, Converting.fromObj.ActiveDirectory))
         Assert.Equal("<Not Set>", Converting.FromProperty(Nothing, Converting.fromObj.ActiveDirectory))
+        Assert.Equal("<Not Set>", Converting.FromProperty(New Byte() {}, Converting.fromObj.ActiveDirectory))
+        Assert.Equal("<Not Set>", Converting.FromProperty(New String() {}, Converting.fromObj.RegistryEditor))
         Assert.Equal("4294967303", Converting.FromLargeInteger(New LargeValue With {.HighPart = 1, .LowPart = 7}))
     End Sub
 
@@ -19,6 +21,11 @@ Public Class ConvertingTests
         Public Property HighPart As Integer Implements ActiveDs.LargeInteger.HighPart
         Public Property LowPart As Integer Implements ActiveDs.LargeInteger.LowPart
     End Class
+
+    <Fact>
+    Public Sub CountryCodeGivesTheIsoCode()
+        Assert.Equal({"SE", "GB", "AD", "TL"}, {"SWEDEN", "UNITED KINGDOM", "ANDORRA", "EAST TIMOR"}.Select(AddressOf Converting.CountryCode))
+    End Sub
 
     <Fact>
     Public Sub BytesSwitchesUnitAt1024()

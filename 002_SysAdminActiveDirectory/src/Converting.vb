@@ -69,6 +69,7 @@ Public Class Converting
                     s = s & ss & " "
             End Select
         Next
+        If s = "" Then Return ret
         ret = Mid(s, 1, s.Length - 1)
         Return ret
     End Function
@@ -92,6 +93,7 @@ Public Class Converting
                     s = s & FromProperty(obj(i), from) & vbCrLf
             End Select
         Next
+        If s = "" Then Return ret
         If from <> fromObj.RegistryEditor Then
             ret = Mid(s, 1, s.Length - 1)
         Else
@@ -138,7 +140,7 @@ Public Class Converting
         Temp.Text = "Algeria" : Temp.Value = "DZ"
         List.Add(Temp)
         Temp = New CountryListItem
-        Temp.Text = "Andorra" : Temp.Value = "AN"
+        Temp.Text = "Andorra" : Temp.Value = "AD"
         List.Add(Temp)
         Temp = New CountryListItem
         Temp.Text = "Angola" : Temp.Value = "AO"
@@ -279,7 +281,7 @@ Public Class Converting
         Temp.Text = "Dominican Republic" : Temp.Value = "DO"
         List.Add(Temp)
         Temp = New CountryListItem
-        Temp.Text = "East Timor" : Temp.Value = "TP"
+        Temp.Text = "East Timor" : Temp.Value = "TL"
         List.Add(Temp)
         Temp = New CountryListItem
         Temp.Text = "Ecuador" : Temp.Value = "EC"
@@ -618,7 +620,7 @@ Public Class Converting
         Temp.Text = "Swaziland" : Temp.Value = "SZ"
         List.Add(Temp)
         Temp = New CountryListItem
-        Temp.Text = "Sweden" : Temp.Value = "SW"
+        Temp.Text = "Sweden" : Temp.Value = "SE"
         List.Add(Temp)
         Temp = New CountryListItem
         Temp.Text = "Switzerland" : Temp.Value = "CH"
@@ -666,7 +668,7 @@ Public Class Converting
         Temp.Text = "United Arab Emirates" : Temp.Value = "AE"
         List.Add(Temp)
         Temp = New CountryListItem
-        Temp.Text = "United Kingdom" : Temp.Value = "UK"
+        Temp.Text = "United Kingdom" : Temp.Value = "GB"
         List.Add(Temp)
         Temp = New CountryListItem
         Temp.Text = "United States" : Temp.Value = "US"
