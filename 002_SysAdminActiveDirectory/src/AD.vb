@@ -93,7 +93,7 @@ Public Class AD
                 de.Properties(propertyName).Clear()
             End If
         Catch ex As Exception
-
+            Throw
         End Try
         de.CommitChanges()
         de.Close()
@@ -109,7 +109,7 @@ Public Class AD
                 de.Properties(propertyName).Clear()
             End If
         Catch ex As Exception
-
+            Throw
         End Try
         de.CommitChanges()
         de.Close()
@@ -125,6 +125,7 @@ Public Class AD
                 de.Properties(propertyName).Clear()
             End If
         Catch ex As Exception
+            Throw
         End Try
         de.CommitChanges()
         de.Close()
@@ -266,6 +267,7 @@ Public Class AD
             Next
             MemberOfDirectoryEntry.Close()
         Catch ex As Exception
+            Throw
         End Try
         Return result
     End Function
