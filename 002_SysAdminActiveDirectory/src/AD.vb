@@ -184,6 +184,8 @@ Public Class AD
             de = GetDirectoryEntry("LDAP://" & DomainName)
             Dim output As DirectoryEntry = de.Children.Find("CN=" & Name, objectCategory)
             result = output.Guid.ToString
+            output.Close()
+            de.Close()
         Catch ex As DirectoryServices.DirectoryServicesCOMException
         End Try
         Return result
@@ -210,25 +212,31 @@ Public Class AD
     End Function
     Public Shared Sub Delete(Path As String)
         Dim de As DirectoryEntry = GetDirectoryEntry(Path)
-        de.Parent.Children.Remove(de)
+        Dim parent As DirectoryEntry = de.Parent
+        parent.Children.Remove(de)
+        parent.Close()
+        de.Close()
     End Sub
     Public Shared Function GetManageName(Path As String) As String
         If Path.Length > 7 Then
-            Return CType(GetDirectoryEntry(Path).InvokeGet("displayName"), String)
+            Using de As DirectoryEntry = GetDirectoryEntry(Path)
+                Return CType(de.InvokeGet("displayName"), String)
+            End Using
         Else
             Return String.Empty
         End If
     End Function
     Public Shared Function IsExists(DomainName As String, Name As String, ObjectCategory As String, PropertyName As String) As Boolean
-        Dim de As DirectoryEntry = GetDirectoryEntry("LDAP://" & DomainName)
-        Dim ds As New DirectorySearcher(de)
-        ds.Filter = "(&(objectCategory=" & ObjectCategory & ")(" & PropertyName & "=" & EscapeLdapFilterValue(Name) & "))"
-        Dim srcollection As SearchResultCollection = ds.FindAll
-        If srcollection.Count > 0 Then
-            Return True
-        Else
-            Return False
-        End If
+        Using de As DirectoryEntry = GetDirectoryEntry("LDAP://" & DomainName), ds As New DirectorySearcher(de)
+            ds.Filter = "(&(objectCategory=" & ObjectCategory & ")(" & PropertyName & "=" & EscapeLdapFilterValue(Name) & "))"
+            Using srcollection As SearchResultCollection = ds.FindAll
+                If srcollection.Count > 0 Then
+                    Return True
+                Else
+                    Return False
+                End If
+            End Using
+        End Using
     End Function
 
     Private Shared Function EscapeLdapFilterValue(Value As String) As String
@@ -262,9 +270,13 @@ Public Class AD
                 Dim GroupId As Integer = CType(de.InvokeGet("primaryGroupToken"), Integer)
                 If GroupId = Id Then
                     result = CType(de.InvokeGet("distinguishedName"), String)
+                    de.Close()
                     Exit For
                 End If
+                de.Close()
             Next
+            groups.Dispose()
+            GroupSearcher.Dispose()
             MemberOfDirectoryEntry.Close()
         Catch ex As Exception
             Throw

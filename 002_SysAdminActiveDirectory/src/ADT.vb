@@ -17,7 +17,8 @@ Public Class ADT(Of T As New)
             searcher.Filter = Value
             searcher.SearchScope = SearchScope.Subtree
             searcher.Sort = New SortOption(PropertySort, SortDirection.Ascending)
-            For Each result As SearchResult In searcher.FindAll()
+            Dim results As SearchResultCollection = searcher.FindAll()
+            For Each result As SearchResult In results
                 Dim o = Activator.CreateInstance(Of T)
                 Dim objType As Type = o.GetType()
 
@@ -57,6 +58,9 @@ Public Class ADT(Of T As New)
                 Next
                 c.Add(o)
             Next
+            results.Dispose()
+            searcher.Dispose()
+            entry.Close()
         Catch ex As Exception
             Throw
         End Try
@@ -120,6 +124,9 @@ Public Class ADT(Of T As New)
             searcher.SearchScope = SearchScope.Subtree
             Dim srcList As SearchResultCollection = searcher.FindAll()
             _count = srcList.Count
+            srcList.Dispose()
+            searcher.Dispose()
+            entry.Close()
         Catch ex As Exception
             Throw
         End Try
@@ -135,7 +142,8 @@ Public Class ADT(Of T As New)
             searcher.Filter = "(&(mailnickname=*)(objectClass=user))"
             searcher.SearchScope = SearchScope.Subtree
             searcher.Sort = New SortOption("CN", SortDirection.Ascending)
-            For Each result As SearchResult In searcher.FindAll()
+            Dim results As SearchResultCollection = searcher.FindAll()
+            For Each result As SearchResult In results
                 Dim o = Activator.CreateInstance(Of T)
                 Dim objType As Type = o.GetType()
 
@@ -161,6 +169,9 @@ Public Class ADT(Of T As New)
                 Next
                 c.Add(o)
             Next
+            results.Dispose()
+            searcher.Dispose()
+            entry.Close()
         Catch ex As Exception
             Throw
         End Try

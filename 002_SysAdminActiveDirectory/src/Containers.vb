@@ -32,7 +32,8 @@ Public Class Containers
             s.SearchScope = SearchScope.OneLevel
             Dim Sort As String = "CN"
             s.Sort = New SortOption(Sort, SortDirection.Ascending)
-            For Each result As SearchResult In s.FindAll()
+            Dim results As SearchResultCollection = s.FindAll()
+            For Each result As SearchResult In results
                 Dim i As New ContainersListItem
                 i.Guid = result.GetDirectoryEntry.Guid.ToString
                 i.Path = result.GetDirectoryEntry.Path.ToString
@@ -44,6 +45,9 @@ Public Class Containers
                 End If
                 l.Add(i)
             Next
+            results.Dispose()
+            s.Dispose()
+            d.Close()
         Catch ex As Exception
             'default to empty container list
         End Try

@@ -13,6 +13,7 @@ Namespace Global.System.DirectoryServices
 
     ''' <summary>One directory object reached by its ADsPath, with a property cache written by CommitChanges.</summary>
     Public Class DirectoryEntry
+        Implements IDisposable
         Private _path As String
         Private _dn As String
         Private _new As DirObject
@@ -173,6 +174,10 @@ Namespace Global.System.DirectoryServices
         Public Sub Close()
             _props = Nothing
             Changed.Clear()
+        End Sub
+
+        Public Sub Dispose() Implements IDisposable.Dispose
+            Close()
         End Sub
     End Class
 

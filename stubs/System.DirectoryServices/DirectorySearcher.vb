@@ -29,6 +29,7 @@ Namespace Global.System.DirectoryServices
     End Class
 
     Public Class DirectorySearcher
+        Implements IDisposable
         Public Property SearchRoot As DirectoryEntry
         Public Property Filter As String = "(objectClass=*)"
         Public Property SearchScope As SearchScope = SearchScope.Subtree
@@ -55,6 +56,10 @@ Namespace Global.System.DirectoryServices
             Return New SearchResultCollection(found.Select(Function(o) New SearchResult(st, o)).ToList)
         End Function
 
+        ''' <summary>A searcher here holds nothing to release.</summary>
+        Public Sub Dispose() Implements IDisposable.Dispose
+        End Sub
+
         Private Function InScope(o As DirObject, root As DirObject) As Boolean
             Select Case SearchScope
                 Case SearchScope.Base : Return o.Key = root.Key
@@ -77,9 +82,14 @@ Namespace Global.System.DirectoryServices
 
     Public Class SearchResultCollection
         Inherits ReadOnlyCollection(Of SearchResult)
+        Implements IDisposable
 
         Friend Sub New(results As IList(Of SearchResult))
             MyBase.New(results)
+        End Sub
+
+        ''' <summary>The results here are plain objects with nothing to release.</summary>
+        Public Sub Dispose() Implements IDisposable.Dispose
         End Sub
     End Class
 
