@@ -17,7 +17,8 @@ Public Class ADT(Of T As New)
             searcher.Filter = Value
             searcher.SearchScope = SearchScope.Subtree
             searcher.Sort = New SortOption(PropertySort, SortDirection.Ascending)
-            For Each result As SearchResult In searcher.FindAll()
+            Dim results As SearchResultCollection = searcher.FindAll()
+            For Each result As SearchResult In results
                 Dim o = Activator.CreateInstance(Of T)
                 Dim objType As Type = o.GetType()
 
@@ -57,7 +58,11 @@ Public Class ADT(Of T As New)
                 Next
                 c.Add(o)
             Next
+            results.Dispose()
+            searcher.Dispose()
+            entry.Close()
         Catch ex As Exception
+            Throw
         End Try
 
         Return c
@@ -81,7 +86,7 @@ Public Class ADT(Of T As New)
                         Case "path"
                             pInfo.SetValue(o, GetDirectoryEntry(Path).Path.ToString, Nothing)
                         Case "domainname"
-                            pInfo.SetValue(o, GetDirectoryEntry(Path).Name.ToString, Nothing)
+                            pInfo.SetValue(o, DomainName, Nothing)
                         Case Else
                             Dim sValue = GetProperty(GetDirectoryEntry(Path), sAttributeName)
                             If pInfo.PropertyType.ToString = "System.Collections.Generic.List`1[System.String]" Then
@@ -103,6 +108,7 @@ Public Class ADT(Of T As New)
 
             Next
         Catch ex As Exception
+            Throw
         End Try
         Return o
     End Function
@@ -118,7 +124,11 @@ Public Class ADT(Of T As New)
             searcher.SearchScope = SearchScope.Subtree
             Dim srcList As SearchResultCollection = searcher.FindAll()
             _count = srcList.Count
+            srcList.Dispose()
+            searcher.Dispose()
+            entry.Close()
         Catch ex As Exception
+            Throw
         End Try
         Return _count
     End Function
@@ -132,7 +142,8 @@ Public Class ADT(Of T As New)
             searcher.Filter = "(&(mailnickname=*)(objectClass=user))"
             searcher.SearchScope = SearchScope.Subtree
             searcher.Sort = New SortOption("CN", SortDirection.Ascending)
-            For Each result As SearchResult In searcher.FindAll()
+            Dim results As SearchResultCollection = searcher.FindAll()
+            For Each result As SearchResult In results
                 Dim o = Activator.CreateInstance(Of T)
                 Dim objType As Type = o.GetType()
 
@@ -158,7 +169,11 @@ Public Class ADT(Of T As New)
                 Next
                 c.Add(o)
             Next
+            results.Dispose()
+            searcher.Dispose()
+            entry.Close()
         Catch ex As Exception
+            Throw
         End Try
         Return c
     End Function
