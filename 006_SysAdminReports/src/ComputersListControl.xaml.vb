@@ -21,7 +21,11 @@ Partial Public Class ComputersListControl
         _DomainName = DomainName
 
         Dim objList As New List(Of ComputerItem)
-        objList = ADT(Of ComputerItem).List(_DomainName, "(objectCategory=computer)", "CN", "computer")
+        Try
+            objList = ADT(Of ComputerItem).List(_DomainName, "(objectCategory=computer)", "CN", "computer")
+        Catch ex As Exception
+            Controls.Notification.Show(My.Resources.Resource.ErrorMessage, Controls.NotificationControl.Statuses.Err)
+        End Try
 
         ComboBox1.Items.Clear()
 

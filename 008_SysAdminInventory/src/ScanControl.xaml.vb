@@ -36,7 +36,12 @@ Partial Public Class ScanControl
 
     Private Sub LoadComputers()
         ' Every computer object with a cn in the domain. Status and LastVerify start empty.
-        Dim list As List(Of ManagementListItem) = SysAdmin.ActiveDirectory.ADT(Of ManagementListItem).List(_DomainName, "(&(objectClass=computer)(cn=*))", "CN", "computer")
+        Dim list As New List(Of ManagementListItem)
+        Try
+            list = SysAdmin.ActiveDirectory.ADT(Of ManagementListItem).List(_DomainName, "(&(objectClass=computer)(cn=*))", "CN", "computer")
+        Catch ex As Exception
+            Notification.Show(ex.Message, NotificationControl.Statuses.Errors)
+        End Try
         For Each row As ManagementListItem In list
             Dim item As New InventoryListItem()
             item.ComputerName = row.Name

@@ -4,7 +4,11 @@
 Public Class ContactControl
 
     Public Sub Show(ByRef nav As NavigateControl, ByVal item As ManagementListItem)
-        DataContext = ADT(Of ContactProperties).GetProperties(item.DomainName, item.Path)
+        Try
+            DataContext = ADT(Of ContactProperties).GetProperties(item.DomainName, item.Path)
+        Catch ex As Exception
+            Notification.Show(ex.Message, NotificationControl.Statuses.Error)
+        End Try
     End Sub
 
 End Class

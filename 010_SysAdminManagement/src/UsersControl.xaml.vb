@@ -7,7 +7,11 @@ Public Class UsersControl
     Private _nav As NavigateControl
 
     Public Sub Show(ByRef nav As NavigateControl, ByVal item As ManagementListItem)
-        DataContext = ADT(Of UserProperties).GetProperties(item.DomainName, item.Path)
+        Try
+            DataContext = ADT(Of UserProperties).GetProperties(item.DomainName, item.Path)
+        Catch ex As Exception
+            Notification.Show(ex.Message, NotificationControl.Statuses.Error)
+        End Try
         _nav = nav
         nav.AddItem(GroupsPage)
         AddHandler nav.Selected, AddressOf Navigate_Selected
