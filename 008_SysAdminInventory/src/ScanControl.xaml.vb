@@ -181,7 +181,6 @@ Partial Public Class ScanControl
 
             ' The share of the rows done so far, rounded once, so the last row gives exactly 100.
             ' An empty list never enters the loop, so Count is never zero here.
-            nn = hfProgress(StackPanel1)
             p = 100 / lstComputers.Count
             nn = p * (i + 1)
             hfSetProgress(nn)
