@@ -87,14 +87,14 @@ Public Class Hardware
             ' amended (localized) qualifiers. Because of the maximum timeout, retrieving the
             ' class has no time bound, and a slow host holds the caller until WMI returns.
             Dim Options As New ObjectGetOptions(Nothing, TimeSpan.MaxValue, True)
-            Dim key As ManagementClass = New ManagementClass(Scope, path, Options)
-            key.Options.UseAmendedQualifiers = True
-            Dim qualifiers As QualifierDataCollection = key.Qualifiers
+            Dim WmiClass As ManagementClass = New ManagementClass(Scope, path, Options)
+            WmiClass.Options.UseAmendedQualifiers = True
+            Dim qualifiers As QualifierDataCollection = WmiClass.Qualifiers
 
             ' GetInstances returns every instance of the class named in Prop. Each instance
             ' becomes one Hashtable, and this enumeration order is kept through to the
             ' returned lists.
-            Dim Instances As ManagementObjectCollection = key.GetInstances
+            Dim Instances As ManagementObjectCollection = WmiClass.GetInstances
             For Each InfoItem As Management.ManagementObject In Instances
                 Dim hsMap As New Hashtable(StringComparer.OrdinalIgnoreCase)
                 For Each InfoSubItem As Object In InfoItem.Properties
@@ -108,7 +108,7 @@ Public Class Hardware
                 InfoItem.Dispose()
             Next
             Instances.Dispose()
-            key.Dispose()
+            WmiClass.Dispose()
         Catch
         End Try
         Return lstPropOut

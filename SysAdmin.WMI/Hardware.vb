@@ -64,15 +64,15 @@ Public Class Hardware
             Dim QDC As QualifierDataCollection = WmiClass.Qualifiers
 
             Dim Instances As ManagementObjectCollection = WmiClass.GetInstances()
-            For Each Drive As ManagementObject In Instances
+            For Each InfoItem As ManagementObject In Instances
                 Dim Properties As New Hashtable(StringComparer.OrdinalIgnoreCase) ' WMI names ignore case: the label "BIOS Characteristics" reads BiosCharacteristics
 
-                For Each PD In Drive.Properties
-                    Properties.Add(PD.Name, Drive(PD.Name))
+                For Each PD In InfoItem.Properties
+                    Properties.Add(PD.Name, InfoItem(PD.Name))
                 Next
 
                 List.Add(Properties)
-                Drive.Dispose()
+                InfoItem.Dispose()
             Next
             Instances.Dispose()
             WmiClass.Dispose()
@@ -85,7 +85,7 @@ Public Class Hardware
     Private Function HardwareList(ByVal lstProperties As List(Of Hashtable), ByVal PropertyNames As List(Of String)) As List(Of List(Of ListItem))
         Dim result As New List(Of List(Of ListItem))
         For z = 0 To lstProperties.Count - 1
-            Dim cdinfo As New List(Of ListItem)
+            Dim deviceInfo As New List(Of ListItem)
             For i = 0 To PropertyNames.Count - 1
                 Try
                     Dim key As String = PropertyNames(i).Replace(" ", "")
@@ -121,11 +121,11 @@ Public Class Hardware
                         c.Value = lstProperties(z).Item(key).ToString
                     End If
 
-                    cdinfo.Add(c)
+                    deviceInfo.Add(c)
                 Catch ex As Exception
                 End Try
             Next
-            result.Add(cdinfo)
+            result.Add(deviceInfo)
         Next
         Return result
     End Function
