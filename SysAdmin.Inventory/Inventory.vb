@@ -31,25 +31,25 @@ Public Class Inventory
     End Function
 
     Public Sub ScanSoftware(ByVal DomainName As String, ByVal ComputerName As String)
-        Dim inv As New Inventory2(DomainName, ComputerName)
+        Dim inv As New InventoryScan(DomainName, ComputerName)
         inv.Software()
     End Sub
 
     Public Sub ScanHardware(ByVal DomainName As String, ByVal ComputerName As String)
-        Dim inv As New Inventory2(DomainName, ComputerName)
+        Dim inv As New InventoryScan(DomainName, ComputerName)
         inv.Hardware()
     End Sub
 
     ''' <summary>
-    ''' This overload and the next also pass Path through to Inventory2.
+    ''' This overload and the next also pass Path through to InventoryScan.
     ''' </summary>
     Public Sub ScanSoftware(ByVal DomainName As String, ByVal ComputerName As String, ByVal Path As String)
-        Dim inv As New Inventory2(DomainName, ComputerName, Path)
+        Dim inv As New InventoryScan(DomainName, ComputerName, Path)
         inv.Software()
     End Sub
 
     Public Sub ScanHardware(ByVal DomainName As String, ByVal ComputerName As String, ByVal Path As String)
-        Dim inv As New Inventory2(DomainName, ComputerName, Path)
+        Dim inv As New InventoryScan(DomainName, ComputerName, Path)
         inv.Hardware()
     End Sub
 

@@ -59,11 +59,11 @@ Public Class InventoryOverviewControl
 #Region "Hardware"
 
     ''' <summary>
-    ''' The Hardware2 calls for all categories append here, and VerifyHardware reads the combined
+    ''' The CompareHardware calls for all categories append here, and VerifyHardware reads the combined
     ''' result.
     ''' </summary>
     Private lstHardware As New List(Of HardwareVerifyListItem)
-    Private Sub Hardware2(ByVal hard As Hardware, ByVal PropertyName As String)
+    Private Sub CompareHardware(ByVal hard As Hardware, ByVal PropertyName As String)
         Dim oldObjects As New List(Of List(Of HardwareListItem))
         ' The same key selects both the live category and the stored one, so a device can only
         ' match within its own category.
@@ -159,7 +159,7 @@ Public Class InventoryOverviewControl
                 End If
             Next
         Next
-        Dim lst2 As New List(Of SoftwareVerifyListItem)
+        Dim verifyList As New List(Of SoftwareVerifyListItem)
         Dim listItem As SoftwareVerifyListItem
         If newObjects.Count > 0 Then
             For Each p As SoftwareListItem In newObjects
@@ -169,7 +169,7 @@ Public Class InventoryOverviewControl
                 listItem.Version = p.Version
                 listItem.Publisher = p.Publisher
                 listItem.Action = My.Resources.InventoryResource.VerifyDeleted
-                lst2.Add(listItem)
+                verifyList.Add(listItem)
             Next
         End If
         ' Whatever is left in currentObjects is installed on the machine but absent from the
@@ -182,13 +182,13 @@ Public Class InventoryOverviewControl
                 listItem.Version = p.Version
                 listItem.Publisher = p.Publisher
                 listItem.Action = My.Resources.InventoryResource.VerifyInstalled
-                lst2.Add(listItem)
+                verifyList.Add(listItem)
             Next
         End If
-        If lst2.Count > 0 Then
+        If verifyList.Count > 0 Then
             ' This runs on a worker thread, so grid and notification updates must be marshalled
             ' through the Dispatcher.
-            Dispatcher.BeginInvoke(Sub() DataGridSoftware.ItemsSource = (From t In lst2 Order By t.ComputerName, t.Name))
+            Dispatcher.BeginInvoke(Sub() DataGridSoftware.ItemsSource = (From t In verifyList Order By t.ComputerName, t.Name))
             Dispatcher.BeginInvoke(Sub() SysAdmin.Controls.modGlobal.Notification.Hide())
         Else
             Dispatcher.BeginInvoke(Sub() SysAdmin.Controls.modGlobal.Notification.Show(My.Resources.InventoryResource.VerifySoftwareNotFound, SysAdmin.Controls.NotificationControl.Statuses.Good))
@@ -199,22 +199,22 @@ Public Class InventoryOverviewControl
     Private Function VerifyHardware() As Boolean
         lstHardware = New List(Of HardwareVerifyListItem) ' each verify starts afresh, or a second one doubles the rows
         Dim hard As New Hardware(_DomainName, _ComputerName)
-        Hardware2(hard, "cdrom")
-        Hardware2(hard, "monitor")
-        Hardware2(hard, "diskdrives")
-        Hardware2(hard, "ide")
-        Hardware2(hard, "keyboard")
-        Hardware2(hard, "memory")
-        Hardware2(hard, "motherboard")
-        Hardware2(hard, "networkadapter")
-        Hardware2(hard, "operatingsystem")
-        Hardware2(hard, "bios")
-        Hardware2(hard, "pointing")
-        Hardware2(hard, "processor")
-        Hardware2(hard, "sounds")
-        Hardware2(hard, "usb")
-        Hardware2(hard, "video")
-        Hardware2(hard, "printer")
+        CompareHardware(hard, "cdrom")
+        CompareHardware(hard, "monitor")
+        CompareHardware(hard, "diskdrives")
+        CompareHardware(hard, "ide")
+        CompareHardware(hard, "keyboard")
+        CompareHardware(hard, "memory")
+        CompareHardware(hard, "motherboard")
+        CompareHardware(hard, "networkadapter")
+        CompareHardware(hard, "operatingsystem")
+        CompareHardware(hard, "bios")
+        CompareHardware(hard, "pointing")
+        CompareHardware(hard, "processor")
+        CompareHardware(hard, "sounds")
+        CompareHardware(hard, "usb")
+        CompareHardware(hard, "video")
+        CompareHardware(hard, "printer")
 
         If lstHardware.Count > 0 Then
             Dim rows = lstHardware ' this verify's list: a later verify fills a new one

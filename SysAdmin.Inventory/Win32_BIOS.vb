@@ -11,14 +11,14 @@ Public Class Win32_BIOS
     ''' </summary>
     Public Shared Function BIOSCharacteristics(Value) As String
         Dim tmp As String = ""
-        Dim Value2 As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+        Dim items As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         Dim out As String
-        For i As Integer = 0 To Value2.Length - 1
+        For i As Integer = 0 To items.Length - 1
             out = ""
             ' Split has dropped empty pieces, such as one from "" or a trailing ";". A
             ' non-numeric piece makes Convert.ToInt32 throw FormatException, and a number outside
             ' the Int32 range throws OverflowException.
-            Select Case Convert.ToInt32(Value2(i))
+            Select Case Convert.ToInt32(items(i))
                 Case 0
                     out = "Reserved"
                 Case 1
@@ -107,7 +107,7 @@ Public Class Win32_BIOS
             ' Codes below 0 or above 63 leave out empty, so they still add a blank line and
             ' the line count always equals the code count. The last code gets no trailing CR
             ' LF.
-            If i = Value2.Length - 1 Then
+            If i = items.Length - 1 Then
                 tmp = tmp & out
             Else
                 tmp = tmp & out & vbCrLf

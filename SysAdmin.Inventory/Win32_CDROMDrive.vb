@@ -55,16 +55,16 @@ Public Class Win32_CDROMDrive
     ''' </summary>
     Public Shared Function Capabilities(Value As String) As String
         Dim tmp As String = ""
-        Dim Value2 As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+        Dim items As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         Dim out As String
-        For i As Integer = 0 To Value2.Length - 1
+        For i As Integer = 0 To items.Length - 1
             ' Reset for each code, so an unmatched code yields an empty line instead of
             ' repeating the previous code's text.
             out = ""
             ' An empty string or a trailing ';' produces no piece, since Split drops empty
             ' ones. A non-numeric piece makes Convert.ToInt32 throw FormatException, and the
             ' whole call then fails.
-            Select Case Convert.ToInt32(Value2(i))
+            Select Case Convert.ToInt32(items(i))
                 Case 0
                     out = "Unknown"
                 Case 1
@@ -92,7 +92,7 @@ Public Class Win32_CDROMDrive
                 Case 12
                     out = "Ejection Prior to Drive Dismount Not Required"
             End Select
-            If i = Value2.Length - 1 Then
+            If i = items.Length - 1 Then
                 tmp = tmp & out
             Else
                 tmp = tmp & out & vbCrLf

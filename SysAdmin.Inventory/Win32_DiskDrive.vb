@@ -56,16 +56,16 @@ Public Class Win32_DiskDrive
         Dim tmp As String = ""
         ' A null Value throws NullReferenceException here. Empty pieces are dropped, so an
         ' empty string gives an empty result.
-        Dim Value2 As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+        Dim items As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         Dim out As String
-        For i As Integer = 0 To Value2.Length - 1
+        For i As Integer = 0 To items.Length - 1
             ' Cleared on each pass, so a code outside 0 to 12 leaves an empty line rather than
             ' the previous code's text. For example, "3;99" gives "Random Access", then CR LF
             ' and nothing after it.
             out = ""
             ' Any piece that is not a whole number makes Convert.ToInt32 throw FormatException
             ' and ends the whole call. A value beyond Int32 throws OverflowException.
-            Select Case Convert.ToInt32(Value2(i))
+            Select Case Convert.ToInt32(items(i))
                 Case 0
                     out = "Unknown"
                 Case 1
@@ -93,7 +93,7 @@ Public Class Win32_DiskDrive
                 Case 12
                     out = "Ejection Prior to Drive Dismount Not Required"
             End Select
-            If i = Value2.Length - 1 Then
+            If i = items.Length - 1 Then
                 tmp = tmp & out
             Else
                 tmp = tmp & out & vbCrLf

@@ -56,9 +56,9 @@ Public Class Win32_IDEController
         Dim tmp As String = ""
         ' A null Value throws NullReferenceException here. Empty pieces are dropped, so an
         ' empty string gives an empty result.
-        Dim Value2 As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+        Dim items As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         Dim out As String
-        For i As Integer = 0 To Value2.Length - 1
+        For i As Integer = 0 To items.Length - 1
             ' Reset for each code, so an unmatched code such as 13 adds an empty line and
             ' never repeats the text of the code before it. The line count therefore always
             ' equals the code count.
@@ -66,7 +66,7 @@ Public Class Win32_IDEController
             ' Convert.ToInt32 throws FormatException on a non-numeric piece and
             ' OverflowException beyond the Int32 range. One bad piece fails the whole string,
             ' and no partial text is returned.
-            Select Case Convert.ToInt32(Value2(i))
+            Select Case Convert.ToInt32(items(i))
                 Case 0
                     out = "Unknown"
                 Case 1
@@ -96,7 +96,7 @@ Public Class Win32_IDEController
             End Select
             ' The separator follows every piece except the last, so n codes give n - 1 CR LF
             ' pairs. For example, three codes give two.
-            If i = Value2.Length - 1 Then
+            If i = items.Length - 1 Then
                 tmp = tmp & out
             Else
                 tmp = tmp & out & vbCrLf

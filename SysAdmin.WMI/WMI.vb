@@ -19,7 +19,7 @@ Public Class WMI
     End Function 'GetProperties
 
 
-    Public Function GetProperties2(ComputerName As String, QueryString As String, Params As ArrayList) As List(Of ListItem)
+    Public Function GetPropertyItems(ComputerName As String, QueryString As String, Params As ArrayList) As List(Of ListItem)
         Dim retList As New List(Of ListItem)
         Try
             Dim scope As New ManagementScope("\\" & ComputerName & "\root\cimv2")
@@ -40,7 +40,7 @@ Public Class WMI
 
         End Try
         Return retList
-    End Function 'GetProperties2
+    End Function 'GetPropertyItems
 
 
     Public Function LoadValue(ComputerName As String, Type As String, Name As String) As Long
@@ -87,14 +87,14 @@ Public Class WMI
 
 
             ' The path to the requested class
-            Dim path1 As New ManagementPath(Type)
+            Dim classPath As New ManagementPath(Type)
 
             'create the options object, and tell
             'WMI to use amended qualifiers
             Dim options As New ObjectGetOptions(Nothing, TimeSpan.MaxValue, True)
 
             ' Get the management class
-            Dim objClass As New ManagementClass(scope, path1, options)
+            Dim objClass As New ManagementClass(scope, classPath, options)
             objClass.Options.UseAmendedQualifiers = True
 
             'read the qualifier data of the class

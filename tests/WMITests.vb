@@ -101,12 +101,12 @@ Public Class WMITests
         Assert.Equal("8.5", rows(1)("Version"))
         Assert.ThrowsAny(Of Exception)(Function() w.GetProperties("PC9", "Select * From Win32_Product", New ArrayList From {"Caption"}))
 
-        Dim items = w.GetProperties2("PC1", "Select * From Win32_Product", New ArrayList From {"Version"})
+        Dim items = w.GetPropertyItems("PC1", "Select * From Win32_Product", New ArrayList From {"Version"})
         Assert.Equal({"19.00", "8.5"}, items.Select(Function(i) CStr(i.Value)))
         Assert.All(items, Sub(i) Assert.Equal("Version", i.Name))
-        items = w.GetProperties2("PC1", "Select * From Win32_Product", New ArrayList From {"Caption", "Version"})
+        items = w.GetPropertyItems("PC1", "Select * From Win32_Product", New ArrayList From {"Caption", "Version"})
         Assert.Equal({"Caption 7-Zip", "Version 19.00", "Caption Notepad++", "Version 8.5"}, items.Select(Function(i) i.Name & " " & i.Value))
-        Assert.Empty(w.GetProperties2("PC9", "Select * From Win32_Product", New ArrayList From {"Version"}))
+        Assert.Empty(w.GetPropertyItems("PC9", "Select * From Win32_Product", New ArrayList From {"Version"}))
     End Sub
 
     <Fact>

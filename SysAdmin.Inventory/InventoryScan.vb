@@ -4,7 +4,7 @@ Imports System.Management
 ''' <summary>
 ''' Scans one computer and saves each category under its own name for that domain and computer.
 ''' </summary>
-Public Class Inventory2
+Public Class InventoryScan
     Private _ComputerName As String
     Private _DomainName As String
     Private _Path As String
@@ -27,25 +27,25 @@ Public Class Inventory2
     Public Sub Hardware()
         Dim h As New Hardware(_DomainName, _ComputerName)
 
-        Hardware2(h, "cdrom")
-        Hardware2(h, "monitor")
-        Hardware2(h, "diskdrives")
-        Hardware2(h, "ide")
-        Hardware2(h, "keyboard")
-        Hardware2(h, "memory")
-        Hardware2(h, "motherboard")
-        Hardware2(h, "networkadapter")
-        Hardware2(h, "operatingsystem")
-        Hardware2(h, "bios")
-        Hardware2(h, "pointing")
-        Hardware2(h, "processor")
-        Hardware2(h, "sounds")
-        Hardware2(h, "usb")
-        Hardware2(h, "video")
-        Hardware2(h, "printer")
+        SaveHardware(h, "cdrom")
+        SaveHardware(h, "monitor")
+        SaveHardware(h, "diskdrives")
+        SaveHardware(h, "ide")
+        SaveHardware(h, "keyboard")
+        SaveHardware(h, "memory")
+        SaveHardware(h, "motherboard")
+        SaveHardware(h, "networkadapter")
+        SaveHardware(h, "operatingsystem")
+        SaveHardware(h, "bios")
+        SaveHardware(h, "pointing")
+        SaveHardware(h, "processor")
+        SaveHardware(h, "sounds")
+        SaveHardware(h, "usb")
+        SaveHardware(h, "video")
+        SaveHardware(h, "printer")
     End Sub
 
-    Private Sub Hardware2(ByVal hard As Hardware, ByVal PropertyName As String)
+    Private Sub SaveHardware(ByVal hard As Hardware, ByVal PropertyName As String)
         Dim listprop As New List(Of List(Of HardwareListItem))
 
         listprop = hard.Properties(PropertyName)
