@@ -36,9 +36,9 @@ Public Partial Class ComputerSoftwareControl
     ''' </summary>
     Private Function Scan() As List(Of SoftwareListItem)
         Dim mComputers As New Computers
-        Dim i As New InventoryDB(Of List(Of SoftwareListItem))
-        i.Init(_DomainName, _ComputerName, "software")
-        Return i.Load()
+        Dim db As New InventoryDB(Of List(Of SoftwareListItem))
+        db.Init(_DomainName, _ComputerName, "software")
+        Return db.Load()
     End Function
 
     Private Sub AsynchronousStart()
@@ -64,9 +64,9 @@ Public Partial Class ComputerSoftwareControl
 
 
     Public Delegate Sub UpdateUIHandler(ByVal Result As List(Of SoftwareListItem))
-    Public Sub UpdateUI(ByVal DiskUsageResult As List(Of SoftwareListItem))
+    Public Sub UpdateUI(ByVal Result As List(Of SoftwareListItem))
         Dim oUpdateUIHandler As New UpdateUIHandler(AddressOf UpdateUIIndicators)
-        Dim DiskUsageResultRef As System.Collections.Generic.List(Of SoftwareListItem) = DiskUsageResult
+        Dim DiskUsageResultRef As System.Collections.Generic.List(Of SoftwareListItem) = Result
         ' Dispatcher.Invoke blocks the worker thread until the grid has been updated on the UI
         ' thread. It also passes exceptions back to CallbackMethod.
         Me.Dispatcher.Invoke(System.Windows.Threading.DispatcherPriority.Normal, oUpdateUIHandler, DiskUsageResultRef)

@@ -139,12 +139,12 @@ Public Class InventoriesControl
 
     Public Delegate Sub UpdateUIHandler(Result As List(Of InventoryListItem))
     Public Sub UpdateUI(Result As List(Of InventoryListItem))
-        Dim temp As New InventoriesControl.UpdateUIHandler(AddressOf UpdateUIIndicators)
+        Dim oUpdateUIHandler As New InventoriesControl.UpdateUIHandler(AddressOf UpdateUIIndicators)
         Dim temp2 As List(Of InventoryListItem) = Result
 
         ' Controls can only be changed on their own thread. Invoke blocks the worker until the
         ' list is bound.
-        Dispatcher.Invoke(DispatcherPriority.Normal, temp, temp2)
+        Dispatcher.Invoke(DispatcherPriority.Normal, oUpdateUIHandler, temp2)
     End Sub
 
     Public Sub UpdateUIIndicators(Result As List(Of InventoryListItem))
@@ -176,15 +176,15 @@ Public Class InventoriesControl
     End Sub
 
     Private Sub btnScan_Click() Handles btnScan.Click
-        Dim mlist As New ManagementListItem
+        Dim scanItem As New ManagementListItem
 
-        mlist.Name = My.Resources.InventoryResource.ScanLabel
+        scanItem.Name = My.Resources.InventoryResource.ScanLabel
         ' The scan request carries the domain name in lower case.
-        mlist.DomainName = _Domain.ToLower()
-        mlist.Description = My.Resources.InventoryResource.ScanDescriptionLabel
-        mlist.Type = "inventoryscan"
+        scanItem.DomainName = _Domain.ToLower()
+        scanItem.Description = My.Resources.InventoryResource.ScanDescriptionLabel
+        scanItem.Type = "inventoryscan"
 
-        RaiseEvent AddNew(mlist)
+        RaiseEvent AddNew(scanItem)
     End Sub
 
     Private Sub btnReload_Click() Handles btnReload.Click

@@ -29,9 +29,9 @@ Public Class InventoryDB(Of T As New)
             dirDomainInfo.Create()
         End If
 
-        Dim strComputerPath As New DirectoryInfo(DomainPath & "\" & ComputerName)
-        If Not strComputerPath.Exists Then
-            strComputerPath.Create()
+        Dim dirComputerInfo As New DirectoryInfo(DomainPath & "\" & ComputerName)
+        If Not dirComputerInfo.Exists Then
+            dirComputerInfo.Create()
         End If
 
         _FileName = DomainPath & "\" & ComputerName & "\" & PropertyName & ".xml"
@@ -46,9 +46,9 @@ Public Class InventoryDB(Of T As New)
         If Not Path.EndsWith("\") Then Path &= "\"
         Path &= DomainName & "\"
 
-        Dim strComputerPath As New DirectoryInfo(Path & ComputerName)
-        If Not strComputerPath.Exists Then
-            strComputerPath.Create()
+        Dim dirComputerInfo As New DirectoryInfo(Path & ComputerName)
+        If Not dirComputerInfo.Exists Then
+            dirComputerInfo.Create()
         End If
 
         _FileName = Path & ComputerName & "\" & PropertyName & ".xml"
@@ -56,29 +56,29 @@ Public Class InventoryDB(Of T As New)
     End Sub
 
     Public Function Load() As T
-        Dim Settings As T = New T()
+        Dim Data As T = New T()
         Dim xmlSerialize As New XmlSerializer(GetType(T))
 
         Try
             ' FileShare.None means the open fails while another stream holds the file.
             Using oStream As New FileStream(_FileName, FileMode.Open, FileAccess.Read, FileShare.None)
-                Settings = xmlSerialize.Deserialize(oStream)
+                Data = xmlSerialize.Deserialize(oStream)
             End Using
         Catch ex As Exception
 
         End Try
 
         ' A missing, locked or unreadable file returns a new default T.
-        Return Settings
+        Return Data
     End Function
 
-    Public Sub Save(ByVal Settings As T)
+    Public Sub Save(ByVal Data As T)
         Dim xmlSerialize As New XmlSerializer(GetType(T))
 
         ' Update the timestamp of this computer's folder
         Try
-            Dim DomainInfo As New DirectoryInfo(_DirectoryName)
-            DomainInfo.LastWriteTime = Now
+            Dim ComputerInfo As New DirectoryInfo(_DirectoryName)
+            ComputerInfo.LastWriteTime = Now
         Catch
 
         End Try
@@ -87,7 +87,7 @@ Public Class InventoryDB(Of T As New)
             ' FileMode.Create replaces any existing file, so each save overwrites the previous
             ' record.
             Using oStream As New FileStream(_FileName, FileMode.Create, FileAccess.Write, FileShare.None)
-                xmlSerialize.Serialize(oStream, Settings)
+                xmlSerialize.Serialize(oStream, Data)
             End Using
         Catch ex As Exception
             Throw

@@ -64,14 +64,14 @@ Public Class InventoryOverviewControl
     ''' </summary>
     Private lstHardware As New List(Of HardwareVerifyListItem)
     Private Sub CompareHardware(ByVal hard As Hardware, ByVal PropertyName As String)
-        Dim oldObjects As New List(Of List(Of HardwareListItem))
+        Dim currentObjects As New List(Of List(Of HardwareListItem))
         ' The same key selects both the live category and the stored one, so a device can only
         ' match within its own category.
-        oldObjects = hard.Properties(PropertyName)
-        Dim newObjects As New List(Of List(Of HardwareListItem))
+        currentObjects = hard.Properties(PropertyName)
+        Dim storedObjects As New List(Of List(Of HardwareListItem))
         Dim db As New InventoryDB(Of List(Of List(Of HardwareListItem)))
         db.Init(_DomainName, _ComputerName, PropertyName)
-        newObjects = db.Load
+        storedObjects = db.Load
 
         Dim item1 As String = String.Empty
         Dim item2 As String = String.Empty
@@ -79,25 +79,25 @@ Public Class InventoryOverviewControl
         ' Both loops run backwards so that RemoveAt only shifts entries that have already been
         ' visited. Each stored device cancels at most one live device (Exit For). Two stored
         ' entries against one live entry therefore leave one reported.
-        For i2 As Integer = newObjects.Count - 1 To 0 Step -1
+        For i2 As Integer = storedObjects.Count - 1 To 0 Step -1
             ' The first property's Value is the device's only identity, so every inner list must
             ' hold at least one entry.
-            item1 = newObjects(i2)(0).Value
-            For i1 As Integer = oldObjects.Count - 1 To 0 Step -1
-                item2 = oldObjects(i1)(0).Value
+            item1 = storedObjects(i2)(0).Value
+            For i1 As Integer = currentObjects.Count - 1 To 0 Step -1
+                item2 = currentObjects(i1)(0).Value
                 If item1 = item2 Then
-                    oldObjects.RemoveAt(i1)
-                    newObjects.RemoveAt(i2)
+                    currentObjects.RemoveAt(i1)
+                    storedObjects.RemoveAt(i2)
                     Exit For
                 End If
             Next
         Next
 
         Dim listItem As HardwareVerifyListItem
-        ' Entries still in newObjects are in the stored inventory but not on the machine. Entries
-        ' left in oldObjects are on the machine but were never stored.
-        If newObjects.Count > 0 Then
-            For Each p As List(Of HardwareListItem) In newObjects
+        ' Entries still in storedObjects are in the stored inventory but not on the machine. Entries
+        ' left in currentObjects are on the machine but were never stored.
+        If storedObjects.Count > 0 Then
+            For Each p As List(Of HardwareListItem) In storedObjects
                 listItem = New HardwareVerifyListItem
                 listItem.ComputerName = _ComputerName
                 listItem.Type = PropertyName
@@ -106,8 +106,8 @@ Public Class InventoryOverviewControl
                 lstHardware.Add(listItem)
             Next
         End If
-        If oldObjects.Count > 0 Then
-            For Each p As List(Of HardwareListItem) In oldObjects
+        If currentObjects.Count > 0 Then
+            For Each p As List(Of HardwareListItem) In currentObjects
                 listItem = New HardwareVerifyListItem
                 listItem.ComputerName = _ComputerName
                 listItem.Type = PropertyName
@@ -130,39 +130,39 @@ Public Class InventoryOverviewControl
         Await TaskEx.Run(AddressOf VerifyHardware)
     End Sub
     Private Function VerifySoftware() As Boolean
-        Dim newObjects As New List(Of SoftwareListItem)
+        Dim storedObjects As New List(Of SoftwareListItem)
         Dim oldObjects As New List(Of SoftwareListItem)
-        Dim AD As New Software
+        Dim wmiSoftware As New Software
         Dim currentObjects As New List(Of SoftwareListItem)
 
-        currentObjects = AD.ListWMI(_DomainName, _ComputerName)
+        currentObjects = wmiSoftware.ListWMI(_DomainName, _ComputerName)
 
         oldObjects = currentObjects
 
         Dim com As New Computers
-        newObjects = New List(Of SoftwareListItem)
+        storedObjects = New List(Of SoftwareListItem)
         Dim db As New InventoryDB(Of List(Of SoftwareListItem))
         db.Init(_DomainName, _ComputerName, "software")
-        newObjects = db.Load
+        storedObjects = db.Load
         ' Iterating backwards keeps removals from skipping entries. Each stored item cancels at
         ' most one live item.
-        For i2 As Integer = newObjects.Count - 1 To 0 Step -1
-            Dim item1 As SoftwareListItem = newObjects(i2)
+        For i2 As Integer = storedObjects.Count - 1 To 0 Step -1
+            Dim item1 As SoftwareListItem = storedObjects(i2)
             For i1 As Integer = currentObjects.Count - 1 To 0 Step -1
                 Dim item2 As SoftwareListItem = currentObjects(i1)
                 ' An item matches only when Name, Publisher and Version are all equal. A version
                 ' change therefore shows up as one deleted row plus one installed row.
                 If item1.Name = item2.Name And item1.Publisher = item2.Publisher And item1.Version = item2.Version Then
                     currentObjects.RemoveAt(i1)
-                    newObjects.RemoveAt(i2)
+                    storedObjects.RemoveAt(i2)
                     Exit For
                 End If
             Next
         Next
         Dim verifyList As New List(Of SoftwareVerifyListItem)
         Dim listItem As SoftwareVerifyListItem
-        If newObjects.Count > 0 Then
-            For Each p As SoftwareListItem In newObjects
+        If storedObjects.Count > 0 Then
+            For Each p As SoftwareListItem In storedObjects
                 listItem = New SoftwareVerifyListItem
                 listItem.ComputerName = _ComputerName
                 listItem.Name = p.Name
