@@ -35,7 +35,6 @@ Public Partial Class ComputerSoftwareControl
     ''' the stored "software" inventory for this domain and computer.
     ''' </summary>
     Private Function Scan() As List(Of SoftwareListItem)
-        Dim mComputers As New Computers
         Dim db As New InventoryDB(Of List(Of SoftwareListItem))
         db.Init(_DomainName, _ComputerName, "software")
         Return db.Load()
@@ -66,10 +65,9 @@ Public Partial Class ComputerSoftwareControl
     Public Delegate Sub UpdateUIHandler(ByVal Result As List(Of SoftwareListItem))
     Public Sub UpdateUI(ByVal Result As List(Of SoftwareListItem))
         Dim oUpdateUIHandler As New UpdateUIHandler(AddressOf UpdateUIIndicators)
-        Dim DiskUsageResultRef As System.Collections.Generic.List(Of SoftwareListItem) = Result
         ' Dispatcher.Invoke blocks the worker thread until the grid has been updated on the UI
         ' thread. It also passes exceptions back to CallbackMethod.
-        Me.Dispatcher.Invoke(System.Windows.Threading.DispatcherPriority.Normal, oUpdateUIHandler, DiskUsageResultRef)
+        Me.Dispatcher.Invoke(System.Windows.Threading.DispatcherPriority.Normal, oUpdateUIHandler, Result)
     End Sub
 
 

@@ -140,11 +140,10 @@ Public Class InventoriesControl
     Public Delegate Sub UpdateUIHandler(Result As List(Of InventoryListItem))
     Public Sub UpdateUI(Result As List(Of InventoryListItem))
         Dim oUpdateUIHandler As New InventoriesControl.UpdateUIHandler(AddressOf UpdateUIIndicators)
-        Dim temp2 As List(Of InventoryListItem) = Result
 
         ' Controls can only be changed on their own thread. Invoke blocks the worker until the
         ' list is bound.
-        Dispatcher.Invoke(DispatcherPriority.Normal, oUpdateUIHandler, temp2)
+        Dispatcher.Invoke(DispatcherPriority.Normal, oUpdateUIHandler, Result)
     End Sub
 
     Public Sub UpdateUIIndicators(Result As List(Of InventoryListItem))

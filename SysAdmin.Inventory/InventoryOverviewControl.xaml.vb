@@ -131,15 +131,11 @@ Public Class InventoryOverviewControl
     End Sub
     Private Function VerifySoftware() As Boolean
         Dim storedObjects As New List(Of SoftwareListItem)
-        Dim oldObjects As New List(Of SoftwareListItem)
         Dim wmiSoftware As New Software
         Dim currentObjects As New List(Of SoftwareListItem)
 
         currentObjects = wmiSoftware.ListWMI(_DomainName, _ComputerName)
 
-        oldObjects = currentObjects
-
-        Dim com As New Computers
         storedObjects = New List(Of SoftwareListItem)
         Dim db As New InventoryDB(Of List(Of SoftwareListItem))
         db.Init(_DomainName, _ComputerName, "software")

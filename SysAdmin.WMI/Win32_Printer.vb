@@ -47,7 +47,6 @@ Public Class Win32_Printer
   Dim Items As String = ""
   Dim pieces As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
   For i0 As Integer = 0 To pieces.Length - 1
-   Dim seperator As String = ""
    ReturnValue = ""
    Select Convert.ToInt32(pieces(i0))
     Case 0
@@ -95,7 +94,7 @@ Public Class Win32_Printer
     Case 21
      ReturnValue = "Quality Low"
    End Select
-   If i0 = pieces.Length - 1 Then Items += ReturnValue & seperator Else Items += ReturnValue & seperator & vbCrLf
+   If i0 = pieces.Length - 1 Then Items += ReturnValue Else Items += ReturnValue & vbCrLf
   Next 'i0
   Return Items
  End Function
@@ -212,7 +211,6 @@ Public Class Win32_Printer
   Dim Items As String = ""
   Dim pieces As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
   For i0 As Integer = 0 To pieces.Length - 1
-   Dim seperator As String = ""
    ReturnValue = ""
    Select Convert.ToInt32(pieces(i0))
     Case 0
@@ -260,7 +258,7 @@ Public Class Win32_Printer
     Case 21
      ReturnValue = "Quality Low"
    End Select
-   If i0 = pieces.Length - 1 Then Items += ReturnValue & seperator Else Items += ReturnValue & seperator & vbCrLf
+   If i0 = pieces.Length - 1 Then Items += ReturnValue Else Items += ReturnValue & vbCrLf
   Next 'i0
   Return Items
  End Function
@@ -375,7 +373,6 @@ Public Class Win32_Printer
   Dim Items As String = ""
   Dim pieces As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
   For i0 As Integer = 0 To pieces.Length - 1
-   Dim seperator As String = ""
    ReturnValue = ""
    Select Convert.ToInt32(pieces(i0))
     Case 0
@@ -423,7 +420,7 @@ Public Class Win32_Printer
     Case 21
      ReturnValue = "Quality Low"
    End Select
-   If i0 = pieces.Length - 1 Then Items += ReturnValue & seperator Else Items += ReturnValue & seperator & vbCrLf
+   If i0 = pieces.Length - 1 Then Items += ReturnValue Else Items += ReturnValue & vbCrLf
   Next 'i0
   Return Items
  End Function
@@ -648,7 +645,6 @@ Public Class Win32_Printer
   Dim Items As String = ""
   Dim pieces As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
   For i0 As Integer = 0 To pieces.Length - 1
-   Dim seperator As String = ""
    ReturnValue = ""
    Select Convert.ToInt32(pieces(i0))
     Case 1
@@ -752,7 +748,7 @@ Public Class Win32_Printer
     Case 50
      ReturnValue = "PCLXL"
    End Select
-   If i0 = pieces.Length - 1 Then Items += ReturnValue & seperator Else Items += ReturnValue & seperator & vbCrLf
+   If i0 = pieces.Length - 1 Then Items += ReturnValue Else Items += ReturnValue & vbCrLf
   Next 'i0
   Return Items
  End Function
@@ -821,7 +817,6 @@ Public Class Win32_Printer
   Dim Items As String = ""
   Dim pieces As String() = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
   For i0 As Integer = 0 To pieces.Length - 1
-   Dim seperator As String = ""
    ReturnValue = ""
    Select Convert.ToInt32(pieces(i0))
     Case 0
@@ -945,7 +940,7 @@ Public Class Win32_Printer
     Case 59
      ReturnValue = "JIS B10"
    End Select
-   If i0 = pieces.Length - 1 Then Items += ReturnValue & seperator Else Items += ReturnValue & seperator & vbCrLf
+   If i0 = pieces.Length - 1 Then Items += ReturnValue Else Items += ReturnValue & vbCrLf
   Next 'i0
   Return Items
  End Function
