@@ -79,14 +79,14 @@ Public Class Win32_Keyboard
         Dim VReturn As String = ""
         ' Split drops empty pieces, so an empty string gives an empty result. A Nothing
         ' argument throws NullReferenceException here, before any lookup.
-        Dim A() As String = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+        Dim items() As String = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
 
-        For Index As Integer = 0 To A.Length - 1
+        For Index As Integer = 0 To items.Length - 1
             Dim B As String = ""
             ' Each piece must be a whole decimal number within Int32 range. Text like "x"
             ' throws FormatException, and a value past Int32 throws OverflowException. Nothing is
             ' caught here, so the exception reaches the caller.
-            Select Case Convert.ToInt32(A(Index))
+            Select Case Convert.ToInt32(items(Index))
                 Case 0
                     B = "Unknown"
 
@@ -131,7 +131,7 @@ Public Class Win32_Keyboard
             ' newline. "4;7" gives "Supports Writing" & vbNewLine & "Supports Removable Media". An
             ' unlisted code still takes its line, so "4;99;7" gives three lines with an empty
             ' middle one. Duplicate codes repeat their line.
-            If Index = A.Length - 1 Then
+            If Index = items.Length - 1 Then
                 VReturn &= B
             Else
                 VReturn &= B & vbNewLine
@@ -426,13 +426,13 @@ Public Class Win32_MotherboardDevice
         'Description: Array of the specific capabilities of the logical device.
 
         Dim VReturn As String = ""
-        Dim A() As String = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+        Dim items() As String = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
 
-        For Index As Integer = 0 To A.Length - 1
+        For Index As Integer = 0 To items.Length - 1
             Dim B As String = ""
             ' Convert.ToInt32 throws on a non-numeric piece. It also throws on a value
             ' outside Int32 range, and nothing here catches it.
-            Select Case Convert.ToInt32(A(Index))
+            Select Case Convert.ToInt32(items(Index))
                 Case 0
                     B = "Unknown"
 
@@ -474,7 +474,7 @@ Public Class Win32_MotherboardDevice
 
             End Select
             ' The last element is appended without vbNewLine, so "2;3" yields exactly two lines.
-            If Index = A.Length - 1 Then
+            If Index = items.Length - 1 Then
                 VReturn &= B
             Else
                 VReturn &= B & vbNewLine
@@ -734,13 +734,13 @@ Public Class Win32_NetworkAdapter
         'Description: Array of the specific capabilities of the logical device.
 
         Dim VReturn As String = ""
-        Dim A() As String = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+        Dim items() As String = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
 
-        For Index As Integer = 0 To A.Length - 1
+        For Index As Integer = 0 To items.Length - 1
             Dim B As String = ""
             ' Throws FormatException or OverflowException for a piece that is not a whole Int32.
             ' Unlisted numbers only add an empty line.
-            Select Case Convert.ToInt32(A(Index))
+            Select Case Convert.ToInt32(items(Index))
                 Case 0
                     B = "Unknown"
 
@@ -783,7 +783,7 @@ Public Class Win32_NetworkAdapter
             End Select
             ' No newline follows the last element, so a single code such as "5" returns
             ' "Encryption" with no line break.
-            If Index = A.Length - 1 Then
+            If Index = items.Length - 1 Then
                 VReturn &= B
             Else
                 VReturn &= B & vbNewLine

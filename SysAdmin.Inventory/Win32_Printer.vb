@@ -58,7 +58,7 @@ Public Class Win32_Printer
     ''' <param name="Value">The Capabilities Code</param>
     Public Shared Function Capabilities(Value As String) As String
         Dim result As String = ""
-        Dim myArray() As String
+        Dim items() As String
         Dim Counter As Int32
         Dim Value2 As String
 
@@ -68,15 +68,15 @@ Public Class Win32_Printer
         ' element that Convert.ToInt32 rejects with a FormatException. A piece outside the Int32
         ' range raises an OverflowException. In each case the whole call fails. Spaces around
         ' a piece are accepted by the integer parse, so "2; 3" works.
-        myArray = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
-        For Counter = 0 To myArray.Length - 1
+        items = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+        For Counter = 0 To items.Length - 1
             ' The text is reset for every element. Without this, an unmapped code would repeat the
             ' previous element's text instead of producing an empty line.
             Value2 = ""
             ' The table from 0 to 21 is repeated verbatim in CurrentCapabilities and
             ' DefaultCapabilities. A code added or renamed here needs the same change in both, or
             ' the three outputs will disagree.
-            Select Case Convert.ToInt32(myArray(Counter))
+            Select Case Convert.ToInt32(items(Counter))
                 Case 0
                     Value2 = "Unknown"
                 Case 1
@@ -127,7 +127,7 @@ Public Class Win32_Printer
             ' Input order and duplicates are kept, so "3;3" gives two "Duplex Printing" lines. An
             ' unmapped code still takes its line: "2;99;3" gives "Color Printing", an empty line,
             ' then "Duplex Printing".
-            If Counter = myArray.Length - 1 Then
+            If Counter = items.Length - 1 Then
                 result &= Value2
             Else
                 result = result & Value2 & vbCrLf
@@ -272,18 +272,18 @@ Public Class Win32_Printer
     ''' <param name="Value">The Current Capabilities Code</param>
     Public Shared Function CurrentCapabilities(Value As String) As String
         Dim result As String = ""
-        Dim myArray() As String
+        Dim items() As String
         Dim Counter As Int32
         Dim Value2 As String
 
         ' Same list contract as Capabilities. Empty pieces are skipped, a null Value or a
         ' non-numeric piece throws, and the texts are joined with CRLF and no trailing break.
-        myArray = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
-        For Counter = 0 To myArray.Length - 1
+        items = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+        For Counter = 0 To items.Length - 1
             Value2 = ""
             ' This is the same 0 to 21 table as in Capabilities and DefaultCapabilities. Keep all
             ' three identical.
-            Select Case Convert.ToInt32(myArray(Counter))
+            Select Case Convert.ToInt32(items(Counter))
                 Case 0
                     Value2 = "Unknown"
                 Case 1
@@ -329,7 +329,7 @@ Public Class Win32_Printer
                 Case 21
                     Value2 = "Quality Low"
             End Select
-            If Counter = myArray.Length - 1 Then
+            If Counter = items.Length - 1 Then
                 result &= Value2
             Else
                 result = result & Value2 & vbCrLf
@@ -456,18 +456,18 @@ Public Class Win32_Printer
     ''' <param name="Value">The Default Capabilities Code</param>
     Public Shared Function DefaultCapabilities(Value As String) As String
         Dim result As String = ""
-        Dim myArray() As String
+        Dim items() As String
         Dim Counter As Int32
         Dim Value2 As String
 
         ' Same list contract as Capabilities. Empty pieces are skipped, a null Value or a
         ' non-numeric piece throws, and the texts are joined with CRLF and no trailing break.
-        myArray = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
-        For Counter = 0 To myArray.Length - 1
+        items = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+        For Counter = 0 To items.Length - 1
             Value2 = ""
             ' This is the same 0 to 21 table as in Capabilities and CurrentCapabilities. Keep all
             ' three identical.
-            Select Case Convert.ToInt32(myArray(Counter))
+            Select Case Convert.ToInt32(items(Counter))
                 Case 0
                     Value2 = "Unknown"
                 Case 1
@@ -513,7 +513,7 @@ Public Class Win32_Printer
                 Case 21
                     Value2 = "Quality Low"
             End Select
-            If Counter = myArray.Length - 1 Then
+            If Counter = items.Length - 1 Then
                 result &= Value2
             Else
                 result = result & Value2 & vbCrLf
@@ -775,19 +775,19 @@ Public Class Win32_Printer
     ''' <param name="Value">The Languages Supported Code</param>
     Public Shared Function LanguagesSupported(Value As String) As String
         Dim result As String = ""
-        Dim myArray() As String
+        Dim items() As String
         Dim Counter As Int32
         Dim Value2 As String
 
         ' Same list contract as Capabilities. Empty pieces are skipped, a null Value or a
         ' non-numeric piece throws, and the texts are joined with CRLF and no trailing break.
-        myArray = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
-        For Counter = 0 To myArray.Length - 1
+        items = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+        For Counter = 0 To items.Length - 1
             Value2 = ""
             ' Language codes start at 1, so an element "0" produces an empty line in the output.
             ' In the capability lists, by contrast, 0 maps to "Unknown". This table must stay in
             ' step with CurrentLanguage and DefaultLanguage.
-            Select Case Convert.ToInt32(myArray(Counter))
+            Select Case Convert.ToInt32(items(Counter))
                 Case 1
                     Value2 = "Other"
                 Case 2
@@ -889,7 +889,7 @@ Public Class Win32_Printer
                 Case 50
                     Value2 = "PCLXL"
             End Select
-            If Counter = myArray.Length - 1 Then
+            If Counter = items.Length - 1 Then
                 result &= Value2
             Else
                 result = result & Value2 & vbCrLf
@@ -970,18 +970,18 @@ Public Class Win32_Printer
     ''' <param name="Value">The Paper Sizes Supported Code</param>
     Public Shared Function PaperSizesSupported(Value As String) As String
         Dim result As String = ""
-        Dim myArray() As String
+        Dim items() As String
         Dim Counter As Int32
         Dim Value2 As String
 
         ' Same list contract as Capabilities. Empty pieces are skipped, a null Value or a
         ' non-numeric piece throws, and the texts are joined with CRLF and no trailing break.
-        myArray = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
-        For Counter = 0 To myArray.Length - 1
+        items = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+        For Counter = 0 To items.Length - 1
             Value2 = ""
             ' Paper codes run from 0 to 59. Any element above 59, or below 0, yields an empty line
             ' rather than an exception.
-            Select Case Convert.ToInt32(myArray(Counter))
+            Select Case Convert.ToInt32(items(Counter))
                 Case 0
                     Value2 = "Unknown"
                 Case 1
@@ -1103,7 +1103,7 @@ Public Class Win32_Printer
                 Case 59
                     Value2 = "JIS B10"
             End Select
-            If Counter = myArray.Length - 1 Then
+            If Counter = items.Length - 1 Then
                 result &= Value2
             Else
                 result = result & Value2 & vbCrLf

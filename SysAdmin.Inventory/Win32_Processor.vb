@@ -53,17 +53,17 @@ Public Class Win32_Processor
     ''' joined with CRLF. Example: "3;4" gives "Random Access" + CRLF + "Supports Writing".
     ''' </summary>
     Public Shared Function Capabilities(Value As String) As String
-        Dim temp As String()
+        Dim items As String()
         Dim capb As String = ""
         ' Splitting drops empty entries, so an empty Value, or a trailing or doubled semicolon,
         ' adds no element. A Value of Nothing throws here.
-        temp = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
-        For i As Integer = 0 To temp.Length - 1
+        items = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+        For i As Integer = 0 To items.Length - 1
             Dim str As String = ""
             ' Convert.ToInt32 throws FormatException for non-numeric text and
             ' OverflowException for numbers outside the Int32 range. Nothing here catches
             ' either, so one bad entry aborts the whole list.
-            Select Case Convert.ToInt32(temp(i))
+            Select Case Convert.ToInt32(items(i))
                 Case 0
                     str = "Unknown"
                 Case 1
@@ -94,7 +94,7 @@ Public Class Win32_Processor
             ' The separator is added after every entry except the last, so the result has no
             ' trailing CRLF. An unrecognized code still counts as an entry: "3;99" gives
             ' "Random Access" followed by a CRLF and nothing after it.
-            If i = temp.Length - 1 Then
+            If i = items.Length - 1 Then
                 capb &= str
             Else
                 capb &= str & vbCrLf

@@ -51,18 +51,18 @@ Public Class Win32_Processor
 
     Public Shared Function Capabilities(ByVal Value As String) As String
 
-        Dim Functions() As String
+        Dim items() As String
         Dim CapabilitiesText, CapabilitiesString As String
         Dim Counter As Integer
 
         CapabilitiesText = ""
-        Functions = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
+        items = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
 
-        For Counter = 0 To Functions.Length - 1
+        For Counter = 0 To items.Length - 1
 
             CapabilitiesString = ""
 
-            Select Case Convert.ToInt32(Functions(Counter))
+            Select Case Convert.ToInt32(items(Counter))
                 Case 0
                     CapabilitiesString = "Unknown"
                 Case 1
@@ -92,7 +92,7 @@ Public Class Win32_Processor
 
             End Select
 
-            If Counter = Functions.Length - 1 Then
+            If Counter = items.Length - 1 Then
                 CapabilitiesText = CapabilitiesText & CapabilitiesString
             Else
                 CapabilitiesText = CapabilitiesText & CapabilitiesString & vbNewLine
