@@ -112,8 +112,8 @@ Partial Public Class ScanControl
     ''' </summary>
     Private Async Sub Scan()
         Dim bCheck = False
-        Dim nn As Integer
-        Dim p As Double
+        Dim progress As Integer
+        Dim rowShare As Double
         Dim ext As New Extension
         Dim bInventory = False
         hfSetProgress(0)
@@ -135,7 +135,7 @@ Partial Public Class ScanControl
                 If bCheck Then
                     ' Only a reachable machine with a WMI connection gets scanned, hardware first
                     ' and then software.
-                    reply = Await CheckGetWMIConnection(lstComputers(i).ComputerName)
+                    reply = Await CheckWMIConnection(lstComputers(i).ComputerName)
                     If reply Then
                         Try
                             'задаем текст статуса
@@ -181,9 +181,9 @@ Partial Public Class ScanControl
 
             ' The share of the rows done so far, rounded once, so the last row gives exactly 100.
             ' An empty list never enters the loop, so Count is never zero here.
-            p = 100 / lstComputers.Count
-            nn = p * (i + 1)
-            hfSetProgress(nn)
+            rowShare = 100 / lstComputers.Count
+            progress = rowShare * (i + 1)
+            hfSetProgress(progress)
         Next
 
     End Sub
@@ -198,7 +198,7 @@ Partial Public Class ScanControl
     ''' <summary>
     ''' True when WMI on the computer (computer.domain, as the scans reach it) accepts a connection.
     ''' </summary>
-    Private Function CheckGetWMIConnection(ByVal ComputerName As String) As Task(Of Boolean)
+    Private Function CheckWMIConnection(ByVal ComputerName As String) As Task(Of Boolean)
         Return TaskEx.Run(Function() New SysAdmin.WMI.WMI().CheckWMIConnect(ComputerName & "." & _DomainName))
     End Function
 End Class
