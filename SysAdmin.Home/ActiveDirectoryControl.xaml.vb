@@ -9,7 +9,6 @@ Public Class ActiveDirectoryControl
     Private WithEvents Timer1 As New DispatcherTimer
 
     Dim _DomainName As String
-    Dim _DomainMode As String
 #End Region
 
 #Region " Methods "
@@ -42,7 +41,7 @@ Public Class ActiveDirectoryControl
     Private Sub AsynchronousStart()
         Dim AsyncMethod = New AsyncMethodHandler(AddressOf Ping)
 
-        Dim AR = AsyncMethod.BeginInvoke(AddressOf CallbackMethod, Nothing)
+        AsyncMethod.BeginInvoke(AddressOf CallbackMethod, Nothing)
     End Sub
 
     Protected Sub CallbackMethod(ByVal ar As IAsyncResult)
@@ -60,8 +59,7 @@ Public Class ActiveDirectoryControl
     Delegate Sub UpdateUIHandler(ByVal Result As PingReply)
     Sub UpdateUI(ByVal Result As PingReply)
         Dim updater As New UpdateUIHandler(AddressOf UpdateUIIndicators)
-        Dim tr = Result
-        [Dispatcher].Invoke(DispatcherPriority.Normal, updater, tr)
+        [Dispatcher].Invoke(DispatcherPriority.Normal, updater, Result)
     End Sub
 
     Sub UpdateUIIndicators(ByVal Result As PingReply)
