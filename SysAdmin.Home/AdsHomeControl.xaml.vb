@@ -8,7 +8,7 @@ Public Class AdsHomeControl
     Private _Address As String = "http://banners.example/ads.html"
     Private WithEvents WebBrowser1 As New System.Windows.Forms.WebBrowser
 
-    Private Sub AdsControl_Loaded(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
+    Private Sub AdsHomeControl_Loaded(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
         Try
             Dim WFH As New WindowsFormsHost
             WFH.Child = WebBrowser1
