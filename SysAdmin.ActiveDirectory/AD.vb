@@ -173,8 +173,7 @@ Public Class AD
         If Not Path.Contains("LDAP://") Then
             Path = "LDAP://" & Path
         End If
-        Dim de As New DirectoryEntry
-        de = GetDirectoryEntry(Path)
+        Dim de As DirectoryEntry = GetDirectoryEntry(Path)
         Return de.Guid.ToString
     End Function
     Public Shared Function FindObject(DomainName As String, Name As String, objectCategory As String) As String
@@ -355,8 +354,7 @@ Public Class AD
     End Function
     Public Shared Sub SaveMemberOf(DomainName As String, Path As String, MemberOf As List(Of String))
 
-        Dim omemberOf As New ObjectMemberOf
-        omemberOf = ADT(Of ObjectMemberOf).GetProperties(DomainName, Path)
+        Dim omemberOf As ObjectMemberOf = ADT(Of ObjectMemberOf).GetProperties(DomainName, Path)
         If Not IsNothing(MemberOf) Then
             Dim MemberOfMembers As New List(Of Members)
             If Not IsNothing(omemberOf.MemberOf) Then

@@ -8,8 +8,7 @@ Public Class Containers
         Return List(Nothing)
     End Function
     Public Function List(ByVal Path As String) As List(Of ContainersListItem)
-        Dim c As New List(Of ContainersListItem)
-        c = List2(Path, "container")
+        Dim c As List(Of ContainersListItem) = List2(Path, "container")
         c.AddRange(List2(Path, "builtinDomain"))
         c.AddRange(List2(Path, "organizationalUnit"))
         c.Sort(Function(n1, n2) n1.Name.CompareTo(n2.Name))
