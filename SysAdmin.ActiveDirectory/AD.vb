@@ -371,9 +371,8 @@ Public Class AD
                 For j As Integer = 0 To MemberOfMembers.Count - 1
                     Dim member As Members = MemberOfMembers(j)
                     If member.Path = MemberOf(i) Then
-                        Dim member2 As Members = MemberOfMembers(j)
-                        member2.IsDeleted = False
-                        MemberOfMembers(j) = member2
+                        member.IsDeleted = False
+                        MemberOfMembers(j) = member
                         found = True
                         Exit For
                     End If
