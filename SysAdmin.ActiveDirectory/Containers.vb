@@ -8,16 +8,16 @@ Public Class Containers
         Return List(Nothing)
     End Function
     Public Function List(ByVal Path As String) As List(Of ContainersListItem)
-        Dim c As List(Of ContainersListItem) = List2(Path, "container")
-        c.AddRange(List2(Path, "builtinDomain"))
-        c.AddRange(List2(Path, "organizationalUnit"))
+        Dim c As List(Of ContainersListItem) = ListOfCategory(Path, "container")
+        c.AddRange(ListOfCategory(Path, "builtinDomain"))
+        c.AddRange(ListOfCategory(Path, "organizationalUnit"))
         c.Sort(Function(n1, n2) n1.Name.CompareTo(n2.Name))
         Return c
     End Function
-    Private Function List2(ByVal objectCategory As String) As List(Of ContainersListItem)
-        Return List2(Nothing, objectCategory)
+    Private Function ListOfCategory(ByVal objectCategory As String) As List(Of ContainersListItem)
+        Return ListOfCategory(Nothing, objectCategory)
     End Function
-    Private Function List2(ByVal Path As String, ByVal objectCategory As String) As List(Of ContainersListItem)
+    Private Function ListOfCategory(ByVal Path As String, ByVal objectCategory As String) As List(Of ContainersListItem)
         Dim l As New List(Of ContainersListItem)
         Try
             Dim d As DirectoryEntry
