@@ -10,12 +10,12 @@ Public Class AD
             domainListItem.Name = domain.Name.ToUpper
             domainListItem.Path = "LDAP://" & domain.Name
             Select Case domain.DomainMode
-                Case 0 : domainListItem.DomainMode = "Windows 2000 Mixed Domain"
-                Case 1 : domainListItem.DomainMode = "Windows 2000 Native Domain"
-                Case 3 : domainListItem.DomainMode = "Windows 2003 Domain"
-                Case 2 : domainListItem.DomainMode = "Windows 2003 Interim Domain"
-                Case 4 : domainListItem.DomainMode = "Windows 2008 Domain"
-                Case 5 : domainListItem.DomainMode = "Windows 2008 R2 Domain"
+                Case DomainMode.Windows2000MixedDomain : domainListItem.DomainMode = "Windows 2000 Mixed Domain"
+                Case DomainMode.Windows2000NativeDomain : domainListItem.DomainMode = "Windows 2000 Native Domain"
+                Case DomainMode.Windows2003Domain : domainListItem.DomainMode = "Windows 2003 Domain"
+                Case DomainMode.Windows2003InterimDomain : domainListItem.DomainMode = "Windows 2003 Interim Domain"
+                Case DomainMode.Windows2008Domain : domainListItem.DomainMode = "Windows 2008 Domain"
+                Case DomainMode.Windows2008R2Domain : domainListItem.DomainMode = "Windows 2008 R2 Domain"
                 Case Else
                     domainListItem.DomainMode = domain.DomainMode
             End Select
@@ -30,12 +30,12 @@ Public Class AD
                     DLI.Name = childDomain.Name.ToUpper
                     DLI.Path = "LDAP://" & childDomain.Name
                     Select Case childDomain.DomainMode
-                        Case 0 : DLI.DomainMode = "Windows 2000 Mixed Domain"
-                        Case 1 : DLI.DomainMode = "Windows 2000 Native Domain"
-                        Case 3 : DLI.DomainMode = "Windows 2003 Domain"
-                        Case 2 : DLI.DomainMode = "Windows 2003 Interim Domain"
-                        Case 4 : DLI.DomainMode = "Windows 2008 Domain"
-                        Case 5 : DLI.DomainMode = "Windows 2008 R2 Domain"
+                        Case DomainMode.Windows2000MixedDomain : DLI.DomainMode = "Windows 2000 Mixed Domain"
+                        Case DomainMode.Windows2000NativeDomain : DLI.DomainMode = "Windows 2000 Native Domain"
+                        Case DomainMode.Windows2003Domain : DLI.DomainMode = "Windows 2003 Domain"
+                        Case DomainMode.Windows2003InterimDomain : DLI.DomainMode = "Windows 2003 Interim Domain"
+                        Case DomainMode.Windows2008Domain : DLI.DomainMode = "Windows 2008 Domain"
+                        Case DomainMode.Windows2008R2Domain : DLI.DomainMode = "Windows 2008 R2 Domain"
                         Case Else
                             DLI.DomainMode = childDomain.DomainMode
                     End Select
