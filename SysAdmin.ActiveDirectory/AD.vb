@@ -62,10 +62,10 @@ Public Class AD
         Return de
     End Function
 
-    Public Shared Sub SetProperty(Path As String, MethodName As String, Value As Object)
+    Public Shared Sub SetProperty(Path As String, PropertyName As String, Value As Object)
 
         Dim de As DirectoryEntry = GetDirectoryEntry(Path)
-        de.Properties(MethodName).Value = Value
+        de.Properties(PropertyName).Value = Value
         de.CommitChanges()
         de.Close()
     End Sub
@@ -259,8 +259,8 @@ Public Class AD
     Public Shared Function GetGroupPathByPrimaryGroupToken(DomainName As String, Id As Integer) As String
         Dim result As String = String.Empty
         Try
-            Dim MemberOfDirectoryEntry As DirectoryEntry = GetDirectoryEntry("LDAP://" & DomainName)
-            Dim GroupSearcher As New DirectorySearcher(MemberOfDirectoryEntry)
+            Dim DomainEntry As DirectoryEntry = GetDirectoryEntry("LDAP://" & DomainName)
+            Dim GroupSearcher As New DirectorySearcher(DomainEntry)
             GroupSearcher.Filter = "(objectCategory=group)"
             Dim groups As SearchResultCollection = GroupSearcher.FindAll
             For i As Integer = 0 To groups.Count - 1
@@ -276,7 +276,7 @@ Public Class AD
             Next
             groups.Dispose()
             GroupSearcher.Dispose()
-            MemberOfDirectoryEntry.Close()
+            DomainEntry.Close()
         Catch ex As Exception
             Throw
         End Try

@@ -3,10 +3,10 @@ Imports SysAdmin.ActiveDirectory.AD
 
 Public Class ADT(Of T As New)
 
-    Public Shared Function List(ByVal Value As String, ByVal PropertySort As String) As List(Of T)
-        Return List(Nothing, Value, PropertySort, "")
+    Public Shared Function List(ByVal Filter As String, ByVal PropertySort As String) As List(Of T)
+        Return List(Nothing, Filter, PropertySort, "")
     End Function
-    Public Shared Function List(ByVal DomainName As String, ByVal Value As String, ByVal PropertySort As String, ByVal Type As String) As List(Of T)
+    Public Shared Function List(ByVal DomainName As String, ByVal Filter As String, ByVal PropertySort As String, ByVal Type As String) As List(Of T)
         Dim c As New List(Of T)
         Dim _DomainName As String = "LDAP://" & DomainName
         Try
@@ -14,7 +14,7 @@ Public Class ADT(Of T As New)
             Dim searcher As New DirectorySearcher(entry)
             searcher.SizeLimit = Settings.SearchSizeLimit
             searcher.PageSize = Settings.SearchSizeLimit
-            searcher.Filter = Value
+            searcher.Filter = Filter
             searcher.SearchScope = SearchScope.Subtree
             searcher.Sort = New SortOption(PropertySort, SortDirection.Ascending)
             Dim results As SearchResultCollection = searcher.FindAll()
