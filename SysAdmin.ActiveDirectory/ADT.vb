@@ -8,9 +8,9 @@ Public Class ADT(Of T As New)
     End Function
     Public Shared Function List(ByVal DomainName As String, ByVal Filter As String, ByVal PropertySort As String, ByVal Type As String) As List(Of T)
         Dim c As New List(Of T)
-        Dim _DomainName As String = "LDAP://" & DomainName
+        Dim DomainPath As String = "LDAP://" & DomainName
         Try
-            Dim entry As DirectoryEntry = GetDirectoryEntry(_DomainName)
+            Dim entry As DirectoryEntry = GetDirectoryEntry(DomainPath)
             Dim searcher As New DirectorySearcher(entry)
             searcher.SizeLimit = Settings.SearchSizeLimit
             searcher.PageSize = Settings.SearchSizeLimit
@@ -113,10 +113,10 @@ Public Class ADT(Of T As New)
         Return o
     End Function
     Public Shared Function Count(ByVal DomainName As String, ByVal Filter As String) As Long
-        Dim _DomainName As String = "LDAP://" & DomainName
+        Dim DomainPath As String = "LDAP://" & DomainName
         Dim _count As Long
         Try
-            Dim entry As DirectoryEntry = GetDirectoryEntry(_DomainName)
+            Dim entry As DirectoryEntry = GetDirectoryEntry(DomainPath)
             Dim searcher As New DirectorySearcher(entry)
             searcher.SizeLimit = Settings.SearchSizeLimit
             searcher.PageSize = Settings.SearchSizeLimit

@@ -124,9 +124,9 @@ Public Class Converting
         Dim i As Integer
         Dim List As New List(Of CountryListItem)
         Dim Temp As CountryListItem
-        Dim x As String
+        Dim code As String
 
-        x = ""
+        code = ""
         Temp = New CountryListItem
         Temp.Text = "" : Temp.Value = ""
         List.Add(Temp)
@@ -706,10 +706,10 @@ Public Class Converting
 
         For i = 0 To List.Count - 1
             If List(i).Text.ToUpper = CountryName Then
-                x = List(i).Value : Exit For
+                code = List(i).Value : Exit For
             End If
         Next
-        Return x
+        Return code
     End Function
 
 End Class
