@@ -10,12 +10,12 @@ Public Class AD
             domainListItem.Name = domain.Name.ToUpper
             domainListItem.Path = "LDAP://" & domain.Name
             Select Case domain.DomainMode
-                Case 0 : domainListItem.DomainMode = "Windows 2000 Mixed Domain"
-                Case 1 : domainListItem.DomainMode = "Windows 2000 Native Domain"
-                Case 3 : domainListItem.DomainMode = "Windows 2003 Domain"
-                Case 2 : domainListItem.DomainMode = "Windows 2003 Interim Domain"
-                Case 4 : domainListItem.DomainMode = "Windows 2008 Domain"
-                Case 5 : domainListItem.DomainMode = "Windows 2008 R2 Domain"
+                Case DomainMode.Windows2000MixedDomain : domainListItem.DomainMode = "Windows 2000 Mixed Domain"
+                Case DomainMode.Windows2000NativeDomain : domainListItem.DomainMode = "Windows 2000 Native Domain"
+                Case DomainMode.Windows2003Domain : domainListItem.DomainMode = "Windows 2003 Domain"
+                Case DomainMode.Windows2003InterimDomain : domainListItem.DomainMode = "Windows 2003 Interim Domain"
+                Case DomainMode.Windows2008Domain : domainListItem.DomainMode = "Windows 2008 Domain"
+                Case DomainMode.Windows2008R2Domain : domainListItem.DomainMode = "Windows 2008 R2 Domain"
                 Case Else
                     domainListItem.DomainMode = domain.DomainMode
             End Select
@@ -30,12 +30,12 @@ Public Class AD
                     DLI.Name = childDomain.Name.ToUpper
                     DLI.Path = "LDAP://" & childDomain.Name
                     Select Case childDomain.DomainMode
-                        Case 0 : DLI.DomainMode = "Windows 2000 Mixed Domain"
-                        Case 1 : DLI.DomainMode = "Windows 2000 Native Domain"
-                        Case 3 : DLI.DomainMode = "Windows 2003 Domain"
-                        Case 2 : DLI.DomainMode = "Windows 2003 Interim Domain"
-                        Case 4 : DLI.DomainMode = "Windows 2008 Domain"
-                        Case 5 : DLI.DomainMode = "Windows 2008 R2 Domain"
+                        Case DomainMode.Windows2000MixedDomain : DLI.DomainMode = "Windows 2000 Mixed Domain"
+                        Case DomainMode.Windows2000NativeDomain : DLI.DomainMode = "Windows 2000 Native Domain"
+                        Case DomainMode.Windows2003Domain : DLI.DomainMode = "Windows 2003 Domain"
+                        Case DomainMode.Windows2003InterimDomain : DLI.DomainMode = "Windows 2003 Interim Domain"
+                        Case DomainMode.Windows2008Domain : DLI.DomainMode = "Windows 2008 Domain"
+                        Case DomainMode.Windows2008R2Domain : DLI.DomainMode = "Windows 2008 R2 Domain"
                         Case Else
                             DLI.DomainMode = childDomain.DomainMode
                     End Select
@@ -62,10 +62,10 @@ Public Class AD
         Return de
     End Function
 
-    Public Shared Sub SetProperty(Path As String, MethodName As String, Value As Object)
+    Public Shared Sub SetProperty(Path As String, PropertyName As String, Value As Object)
 
         Dim de As DirectoryEntry = GetDirectoryEntry(Path)
-        de.Properties(MethodName).Value = Value
+        de.Properties(PropertyName).Value = Value
         de.CommitChanges()
         de.Close()
     End Sub
@@ -173,8 +173,7 @@ Public Class AD
         If Not Path.Contains("LDAP://") Then
             Path = "LDAP://" & Path
         End If
-        Dim de As New DirectoryEntry
-        de = GetDirectoryEntry(Path)
+        Dim de As DirectoryEntry = GetDirectoryEntry(Path)
         Return de.Guid.ToString
     End Function
     Public Shared Function FindObject(DomainName As String, Name As String, objectCategory As String) As String
@@ -260,8 +259,8 @@ Public Class AD
     Public Shared Function GetGroupPathByPrimaryGroupToken(DomainName As String, Id As Integer) As String
         Dim result As String = String.Empty
         Try
-            Dim MemberOfDirectoryEntry As DirectoryEntry = GetDirectoryEntry("LDAP://" & DomainName)
-            Dim GroupSearcher As New DirectorySearcher(MemberOfDirectoryEntry)
+            Dim DomainEntry As DirectoryEntry = GetDirectoryEntry("LDAP://" & DomainName)
+            Dim GroupSearcher As New DirectorySearcher(DomainEntry)
             GroupSearcher.Filter = "(objectCategory=group)"
             Dim groups As SearchResultCollection = GroupSearcher.FindAll
             For i As Integer = 0 To groups.Count - 1
@@ -277,7 +276,7 @@ Public Class AD
             Next
             groups.Dispose()
             GroupSearcher.Dispose()
-            MemberOfDirectoryEntry.Close()
+            DomainEntry.Close()
         Catch ex As Exception
             Throw
         End Try
@@ -355,8 +354,7 @@ Public Class AD
     End Function
     Public Shared Sub SaveMemberOf(DomainName As String, Path As String, MemberOf As List(Of String))
 
-        Dim omemberOf As New ObjectMemberOf
-        omemberOf = ADT(Of ObjectMemberOf).GetProperties(DomainName, Path)
+        Dim omemberOf As ObjectMemberOf = ADT(Of ObjectMemberOf).GetProperties(DomainName, Path)
         If Not IsNothing(MemberOf) Then
             Dim MemberOfMembers As New List(Of Members)
             If Not IsNothing(omemberOf.MemberOf) Then
@@ -373,9 +371,8 @@ Public Class AD
                 For j As Integer = 0 To MemberOfMembers.Count - 1
                     Dim member As Members = MemberOfMembers(j)
                     If member.Path = MemberOf(i) Then
-                        Dim member2 As Members = MemberOfMembers(j)
-                        member2.IsDeleted = False
-                        MemberOfMembers(j) = member2
+                        member.IsDeleted = False
+                        MemberOfMembers(j) = member
                         found = True
                         Exit For
                     End If
