@@ -1,6 +1,6 @@
 Public Class SettingsTabPageInventory
 
-    Private Sub SettingsTabPageDisplay_Loaded(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Initialized, Me.Loaded
+    Private Sub SettingsTabPageInventory_Loaded(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Initialized, Me.Loaded
         Dim ExtSettings As New Extended.Settings
 
         txtInventoryPath.Text = ExtSettings.InventoryPath.ToString
