@@ -33,8 +33,7 @@ Public Partial Class SettingsControl
         Settings.NotificationInterval = CInt(DisplayPage.txtNotificationShowInterval.Text)
         Management.Settings.ManagementLoadListOnNavigate = ManagementPage.chkManagementShowListOnTabClick.IsChecked
         Reports.Settings.ShowReportDate = ReportsPage.chkShowReportDate.IsChecked
-        Dim inventorySetting As New Extended.Settings()
-        inventorySetting.InventoryPath = InventoryPage.txtInventoryPath.Text
+        Extended.Settings.InventoryPath = InventoryPage.txtInventoryPath.Text
         If (DisplayPage.LightTheme.IsChecked) Then
             Controls.modGlobal.SelectedTheme = ThemeType.LightTheme
             Settings.Theme = ThemeType.LightTheme

@@ -1,9 +1,7 @@
 Public Class SettingsTabPageInventory
 
     Private Sub SettingsTabPageInventory_Loaded(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Initialized, Me.Loaded
-        Dim ExtSettings As New Extended.Settings
-
-        txtInventoryPath.Text = ExtSettings.InventoryPath.ToString
+        txtInventoryPath.Text = Extended.Settings.InventoryPath
     End Sub
 
 End Class
