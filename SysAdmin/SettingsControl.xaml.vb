@@ -52,8 +52,8 @@ Public Partial Class SettingsControl
         Else
             DisplayPage.DarkTheme.IsChecked = True
         End If
-        Dim inventory As New Extended.Extension()
-        If (inventory.IsInstalled) Then
+        Dim extension As New Extended.Extension()
+        If (extension.IsInstalled) Then
             Me.inventoryTab.Visibility = Windows.Visibility.Visible
         Else
             Me.inventoryTab.Visibility = Windows.Visibility.Collapsed

@@ -16,9 +16,9 @@ Public Class SettingsTabPageGeneral
         End Try
 
         Try
-            Dim AdvancedStart As New Extended.Extension
+            Dim extension As New Extended.Extension
 
-            If AdvancedStart.IsInstalled = True Then
+            If extension.IsInstalled = True Then
                 Me.RegistrationControl1.Visibility = Windows.Visibility.Visible
                 Me.VersionInfo.Text += " + Extension"
             Else
