@@ -27,18 +27,18 @@ Public Class ConfigSettings
         Save("inventory", GetType(Extended.Settings))
     End Sub
 
-    Private Sub Save(ByVal [name] As String, ByVal [t] As Type)
+    Private Sub Save(ByVal name As String, ByVal t As Type)
         Dim xdoc As New XDocument()
-        xdoc.Add(New XElement([name]))
-        For Each f In [t].GetFields()
+        xdoc.Add(New XElement(name))
+        For Each f In t.GetFields()
             Dim xelem As New XElement("field")
-            Dim attrname As New XAttribute("name", [f].Name)
-            xelem.Add([attrname])
-            Dim attrvalue As New XAttribute("value", [f].GetValue(Nothing))
-            xelem.Add([attrvalue])
+            Dim attrname As New XAttribute("name", f.Name)
+            xelem.Add(attrname)
+            Dim attrvalue As New XAttribute("value", f.GetValue(Nothing))
+            xelem.Add(attrvalue)
             xdoc.Root.Add(xelem)
         Next
-        xdoc.Save(path & [name] & ".config")
+        xdoc.Save(path & name & ".config")
     End Sub
 
     Public Sub Load()
@@ -49,10 +49,10 @@ Public Class ConfigSettings
         Load("inventory", GetType(Extended.Settings))
     End Sub
 
-    Private Sub Load(ByVal [name] As String, ByVal [t] As Type)
+    Private Sub Load(ByVal name As String, ByVal t As Type)
         Try
             Dim xdoc_readdata As String
-            Using str As New FileStream(path & [name] & ".config", FileMode.Open, FileAccess.Read)
+            Using str As New FileStream(path & name & ".config", FileMode.Open, FileAccess.Read)
                 Using sr As New StreamReader(str)
                     xdoc_readdata = sr.ReadToEnd()
                 End Using
@@ -66,9 +66,9 @@ Public Class ConfigSettings
             End Using
             For Each xelem In xdoc.Root.Elements
                 If (xelem.Attribute("value").Value.ToLower = "true" Or xelem.Attribute("value").Value.ToLower = "false") Then
-                    SetValue([t], xelem.Attribute("name").Value, Convert.ToBoolean(xelem.Attribute("value").Value))
+                    SetValue(t, xelem.Attribute("name").Value, Convert.ToBoolean(xelem.Attribute("value").Value))
                 Else
-                    SetValue([t], xelem.Attribute("name").Value, xelem.Attribute("value").Value)
+                    SetValue(t, xelem.Attribute("name").Value, xelem.Attribute("value").Value)
                 End If
             Next
         Catch ex As Exception
@@ -76,10 +76,10 @@ Public Class ConfigSettings
         End Try
     End Sub
 
-    Private Sub SetValue(ByVal t As Type, ByVal [name] As String, ByVal value As Object)
+    Private Sub SetValue(ByVal t As Type, ByVal name As String, ByVal value As Object)
         For Each f In t.GetFields()
-            If (f.Name.ToLower = [name].ToLower) Then
-                Dim type As String = [f].FieldType.ToString
+            If (f.Name.ToLower = name.ToLower) Then
+                Dim type As String = f.FieldType.ToString
                 If (type = "System.String") Then
                     f.SetValue(Nothing, value)
                 ElseIf (type = "System.Int32") Then
