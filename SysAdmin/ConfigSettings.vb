@@ -32,10 +32,8 @@ Public Class ConfigSettings
         xdoc.Add(New XElement(name))
         For Each f In t.GetFields()
             Dim xelem As New XElement("field")
-            Dim attrname As New XAttribute("name", f.Name)
-            xelem.Add(attrname)
-            Dim attrvalue As New XAttribute("value", f.GetValue(Nothing))
-            xelem.Add(attrvalue)
+            xelem.Add(New XAttribute("name", f.Name))
+            xelem.Add(New XAttribute("value", f.GetValue(Nothing)))
             xdoc.Root.Add(xelem)
         Next
         xdoc.Save(path & name & ".config")
@@ -57,7 +55,7 @@ Public Class ConfigSettings
                     xdoc_readdata = sr.ReadToEnd()
                 End Using
             End Using
-            Dim xdoc As New XDocument()
+            Dim xdoc As XDocument
             Dim readerSettings As New XmlReaderSettings()
             readerSettings.DtdProcessing = DtdProcessing.Prohibit
             readerSettings.XmlResolver = Nothing

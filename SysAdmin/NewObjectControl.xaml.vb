@@ -42,8 +42,7 @@ Public Class NewObjectControl
                 Grid1.Children.Add(c)
 
             Case "inventoryscan"
-                Dim i As New Inventory
-                Dim c As IScanControl = i.ScanControl
+                Dim c As IScanControl = New Inventory().ScanControl
 
                 c.Show(item)
                 Grid1.Children.Add(c)

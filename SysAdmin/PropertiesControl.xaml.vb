@@ -74,8 +74,7 @@ Public Class PropertiesControl
                 Grid1.Children.Add(c)
 
             Case "inventory"
-                Dim i As New Inventory
-                Dim c As IComputerControl = i.ComputerControl
+                Dim c As IComputerControl = New Inventory().ComputerControl
 
                 c.Show(NavigateControl1, item)
                 Grid1.Children.Add(c)
