@@ -27,7 +27,7 @@ Public Class PropertiesControl
 	''' <summary>
     ''' Show this control and set all the details.
     ''' </summary>
-    ''' <param name="item">The ManagementControlItem associated with the item selected.</param>
+    ''' <param name="item">The ManagementListItem associated with the item selected.</param>
     Public Sub Show(ByVal item As ManagementListItem) Implements IPropertiesControl.Show
         txtHeader.Text = item.Name
         txtDescription.Text = item.Description
