@@ -27,7 +27,7 @@ Public Class PropertiesControl
 	''' <summary>
     ''' Show this control and set all the details.
     ''' </summary>
-    ''' <param name="item">The ManagementControlItem associated with the item selected.</param>
+    ''' <param name="item">The ManagementListItem associated with the item selected.</param>
     Public Sub Show(ByVal item As ManagementListItem) Implements IPropertiesControl.Show
         txtHeader.Text = item.Name
         txtDescription.Text = item.Description
@@ -74,8 +74,7 @@ Public Class PropertiesControl
                 Grid1.Children.Add(c)
 
             Case "inventory"
-                Dim i As New Inventory
-                Dim c As IComputerControl = i.ComputerControl
+                Dim c As IComputerControl = New Inventory().ComputerControl
 
                 c.Show(NavigateControl1, item)
                 Grid1.Children.Add(c)
