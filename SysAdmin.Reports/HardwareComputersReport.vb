@@ -24,8 +24,6 @@ Public Class HardwareComputersReport
         _Status = ReportStatuses.Completed
 
         Try
-            Dim wmi As New WMI.WMI
-
             Dim hardware As New SysAdmin.WMI.Hardware(ComputerName)
 
             cH.AddRange(ToFullList(hardware.Properties("cdrom"), "CD-ROM"))

@@ -96,7 +96,7 @@ Public Partial Class ReportPreviewControl
         Dim worker As New AsyncMethodHandler(AddressOf Generate)
         Dim cb As AsyncCallback
         cb = New AsyncCallback(AddressOf CallbackMethod)
-        Dim oAsyncResult As IAsyncResult = worker.BeginInvoke(cb, Nothing)
+        worker.BeginInvoke(cb, Nothing)
     End Sub
     Protected Sub CallbackMethod(ByVal ar As System.IAsyncResult)
         Try
@@ -113,8 +113,7 @@ Public Partial Class ReportPreviewControl
 
     Sub UpdateUI(ByVal Result As System.Collections.IList)
         Dim del As New UpdateUIHandler(AddressOf UpdateUIIndicators)
-        Dim varList As System.Collections.IList = Result
-        Dispatcher.Invoke(Windows.Threading.DispatcherPriority.Normal, del, varList)
+        Dispatcher.Invoke(Windows.Threading.DispatcherPriority.Normal, del, Result)
     End Sub
 
     Sub UpdateUIIndicators(ByVal Result As System.Collections.IList)

@@ -15,7 +15,6 @@ Public Class SoftwareComputersReport
     Dim _ResultDescription As String
     Dim _Status As ReportStatuses = ReportStatuses.Ready
     Public Function Results(ByVal DomainName As String, ByVal Param As System.Collections.Generic.List(Of SysAdmin.Extended.ReportParams)) As System.Collections.IList Implements SysAdmin.Extended.IReport.Results
-        Dim wmi As New SysAdmin.WMI.WMI
         Dim cmpr As New Computers
         Dim lstS As New List(Of SoftwareListItem)
         Dim ComputerName As String = SysAdmin.Extended.Helper.GetValueFromParam("ComputerName", Param)
