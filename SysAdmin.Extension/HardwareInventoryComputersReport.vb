@@ -22,10 +22,6 @@ Public Class HardwareInventoryComputersReport
         ' added before the failure are still returned.
         _Status = ReportStatuses.Ready
         Try
-            Dim wmiConnection As New SysAdmin.WMI.WMI
-
-            Dim _harwareM As New SysAdmin.WMI.Hardware(ComputerName)
-
             ' Inventory is stored under the short computer name. With domain "dom", "pc1.dom"
             ' becomes "pc1", and a name without the suffix passes through unchanged. The first
             ' argument of GetList is the storage key, and the second is the label written to

@@ -91,7 +91,6 @@ Public Class HardwareSummaryReport
                 _return = AddToList(_return, Hardware2(comp, "printer"), "Printers", comp)
             End If
         Next
-        Dim _rr = From t In _return Group By t.DeviceType, t.DeviceName Into SCount = Count() Order By DeviceType, DeviceName Select DeviceType, DeviceName, SCount
 
 
         ' Rows are returned ungrouped, one per device per computer, so the template does the

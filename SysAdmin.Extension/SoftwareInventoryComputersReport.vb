@@ -9,8 +9,6 @@ Public Class SoftwareInventoryComputersReport
     Dim _Status As SysAdmin.Extended.Reports.ReportStatuses = SysAdmin.Extended.Reports.ReportStatuses.NotGenerated
     Public Function Results(ByVal DomainName As String, ByVal Param As System.Collections.Generic.List(Of SysAdmin.Extended.ReportParams)) As System.Collections.IList Implements SysAdmin.Extended.IReport.Results
 
-        Dim _WMI As New WMI.WMI
-        Dim LstComputers As New Computers
         Dim LstSoftwares As New List(Of SoftwareListItem)
 
         Dim _CompName As String = SysAdmin.Extended.Helper.GetValueFromParam("ComputerName", Param)

@@ -32,17 +32,14 @@ Public Class SoftwareVerifyReport
             _CompName = _CompName.Replace(String.Concat(".", DomainName), "")
 
             'then wmi
-            Dim lstWMI As New List(Of SysAdmin.Inventory.SoftwareListItem)
             Dim Softwares As New SysAdmin.Inventory.Software
             Dim _softwareWMI As New List(Of SysAdmin.Inventory.SoftwareListItem)
             ' This is the live list. Matched entries are removed from it, and what remains becomes
             ' the Installed rows.
             _softwareWMI = Softwares.ListWMI(DomainName, _CompName)
-            lstWMI = _softwareWMI
 
 
             'lets load the saved softwares
-            Dim _computers As New Computers
             Dim LstSoftwares As New List(Of SoftwareListItem)
             Dim _SoftwareDB As New SysAdmin.Inventory.InventoryDB(Of List(Of SoftwareListItem))
             _SoftwareDB.Init(DomainName, _CompName, "software")
