@@ -15,7 +15,7 @@ Public Class HardwareSummaryReport
     Private _DomainName As String
 
     Public Function Results(ByVal DomainName As String, ByVal Param As System.Collections.Generic.List(Of SysAdmin.Extended.ReportParams)) As System.Collections.IList Implements SysAdmin.Extended.IReport.Results
-        ' Stored here so that Hardware2 can reach the domain. It must be set before Hardware2 is
+        ' Stored here so that LoadHardware can reach the domain. It must be set before LoadHardware is
         ' called.
         _DomainName = DomainName
         _ResultDescription = Description & " " & DomainName
@@ -39,56 +39,56 @@ Public Class HardwareSummaryReport
         For z As Integer = 0 To _listOfComputers.Count - 1
             Dim comp As String = _listOfComputers(z)
             ' Each label is both the text matched in InventoryType and the DeviceType written to
-            ' the rows. The second argument of Hardware2 is the storage key.
+            ' the rows. The second argument of LoadHardware is the storage key.
             If InventoryType.Contains("CD-ROM") Then
-                _return = AddToList(_return, Hardware2(comp, "cdrom"), "CD-ROM", comp)
+                _return = AddToList(_return, LoadHardware(comp, "cdrom"), "CD-ROM", comp)
             End If
             If InventoryType.Contains("Monitor") Then
-                _return = AddToList(_return, Hardware2(comp, "monitor"), "Monitor", comp)
+                _return = AddToList(_return, LoadHardware(comp, "monitor"), "Monitor", comp)
             End If
             If InventoryType.Contains("Disk drives") Then
-                _return = AddToList(_return, Hardware2(comp, "diskdrives"), "Disk drives", comp)
+                _return = AddToList(_return, LoadHardware(comp, "diskdrives"), "Disk drives", comp)
             End If
             If InventoryType.Contains("IDE") Then
-                _return = AddToList(_return, Hardware2(comp, "ide"), "IDE", comp)
+                _return = AddToList(_return, LoadHardware(comp, "ide"), "IDE", comp)
             End If
             If InventoryType.Contains("Keyboard") Then
-                _return = AddToList(_return, Hardware2(comp, "keyboard"), "Keyboard", comp)
+                _return = AddToList(_return, LoadHardware(comp, "keyboard"), "Keyboard", comp)
             End If
             If InventoryType.Contains("Memory") Then
-                _return = AddToList(_return, Hardware2(comp, "memory"), "Memory", comp)
+                _return = AddToList(_return, LoadHardware(comp, "memory"), "Memory", comp)
             End If
             If InventoryType.Contains("Motherboard") Then
-                _return = AddToList(_return, Hardware2(comp, "motherboard"), "Motherboard", comp)
+                _return = AddToList(_return, LoadHardware(comp, "motherboard"), "Motherboard", comp)
             End If
             If InventoryType.Contains("Network adapter") Then
-                _return = AddToList(_return, Hardware2(comp, "networkadapter"), "Network adapter", comp)
+                _return = AddToList(_return, LoadHardware(comp, "networkadapter"), "Network adapter", comp)
             End If
             ' Unlike the single-computer report, this report can also include the stored operating
             ' system.
             If InventoryType.Contains("Operating system") Then
-                _return = AddToList(_return, Hardware2(comp, "operatingsystem"), "Operating system", comp)
+                _return = AddToList(_return, LoadHardware(comp, "operatingsystem"), "Operating system", comp)
             End If
             If InventoryType.Contains("BIOS") Then
-                _return = AddToList(_return, Hardware2(comp, "bios"), "BIOS", comp)
+                _return = AddToList(_return, LoadHardware(comp, "bios"), "BIOS", comp)
             End If
             If InventoryType.Contains("Pointing devices") Then
-                _return = AddToList(_return, Hardware2(comp, "pointing"), "Pointing devices", comp)
+                _return = AddToList(_return, LoadHardware(comp, "pointing"), "Pointing devices", comp)
             End If
             If InventoryType.Contains("Processor") Then
-                _return = AddToList(_return, Hardware2(comp, "processor"), "Processor", comp)
+                _return = AddToList(_return, LoadHardware(comp, "processor"), "Processor", comp)
             End If
             If InventoryType.Contains("Sounds") Then
-                _return = AddToList(_return, Hardware2(comp, "sounds"), "Sounds", comp)
+                _return = AddToList(_return, LoadHardware(comp, "sounds"), "Sounds", comp)
             End If
             If InventoryType.Contains("USB") Then
-                _return = AddToList(_return, Hardware2(comp, "usb"), "USB", comp)
+                _return = AddToList(_return, LoadHardware(comp, "usb"), "USB", comp)
             End If
             If InventoryType.Contains("Video") Then
-                _return = AddToList(_return, Hardware2(comp, "video"), "Video", comp)
+                _return = AddToList(_return, LoadHardware(comp, "video"), "Video", comp)
             End If
             If InventoryType.Contains("Printers") Then
-                _return = AddToList(_return, Hardware2(comp, "printer"), "Printers", comp)
+                _return = AddToList(_return, LoadHardware(comp, "printer"), "Printers", comp)
             End If
         Next
 
@@ -99,7 +99,7 @@ Public Class HardwareSummaryReport
 
     End Function
 
-    Private Function Hardware2(ByVal ComputerName As String, ByVal PropertyName As String) As Generic.List(Of Generic.List(Of HardwareListItem))
+    Private Function LoadHardware(ByVal ComputerName As String, ByVal PropertyName As String) As Generic.List(Of Generic.List(Of HardwareListItem))
         Dim al As New Generic.List(Of Generic.List(Of HardwareListItem))
         Dim invDB As New InventoryDB(Of Generic.List(Of Generic.List(Of HardwareListItem)))
         invDB.Init(_DomainName, ComputerName, PropertyName)

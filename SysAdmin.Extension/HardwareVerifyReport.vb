@@ -33,22 +33,22 @@ Public Class HardwareVerifyReport
 
             ' Each category string is used both to read the current properties and to open the
             ' saved store. It must match in both places.
-            Hardware2(DomainName, _CompName, _hardware, "cdrom")
-            Hardware2(DomainName, _CompName, _hardware, "monitor")
-            Hardware2(DomainName, _CompName, _hardware, "diskdrives")
-            Hardware2(DomainName, _CompName, _hardware, "ide")
-            Hardware2(DomainName, _CompName, _hardware, "keyboard")
-            Hardware2(DomainName, _CompName, _hardware, "memory")
-            Hardware2(DomainName, _CompName, _hardware, "motherboard")
-            Hardware2(DomainName, _CompName, _hardware, "networkadapter")
-            Hardware2(DomainName, _CompName, _hardware, "operatingsystem")
-            Hardware2(DomainName, _CompName, _hardware, "bios")
-            Hardware2(DomainName, _CompName, _hardware, "pointing")
-            Hardware2(DomainName, _CompName, _hardware, "processor")
-            Hardware2(DomainName, _CompName, _hardware, "sounds")
-            Hardware2(DomainName, _CompName, _hardware, "usb")
-            Hardware2(DomainName, _CompName, _hardware, "video")
-            Hardware2(DomainName, _CompName, _hardware, "printer")
+            CompareHardware(DomainName, _CompName, _hardware, "cdrom")
+            CompareHardware(DomainName, _CompName, _hardware, "monitor")
+            CompareHardware(DomainName, _CompName, _hardware, "diskdrives")
+            CompareHardware(DomainName, _CompName, _hardware, "ide")
+            CompareHardware(DomainName, _CompName, _hardware, "keyboard")
+            CompareHardware(DomainName, _CompName, _hardware, "memory")
+            CompareHardware(DomainName, _CompName, _hardware, "motherboard")
+            CompareHardware(DomainName, _CompName, _hardware, "networkadapter")
+            CompareHardware(DomainName, _CompName, _hardware, "operatingsystem")
+            CompareHardware(DomainName, _CompName, _hardware, "bios")
+            CompareHardware(DomainName, _CompName, _hardware, "pointing")
+            CompareHardware(DomainName, _CompName, _hardware, "processor")
+            CompareHardware(DomainName, _CompName, _hardware, "sounds")
+            CompareHardware(DomainName, _CompName, _hardware, "usb")
+            CompareHardware(DomainName, _CompName, _hardware, "video")
+            CompareHardware(DomainName, _CompName, _hardware, "printer")
 
             ' The rows share one computer name, so in effect they are ordered by Type. The LINQ
             ' sort is stable, so within a type the Deleted rows stay ahead of the Installed rows.
@@ -105,7 +105,7 @@ Public Class HardwareVerifyReport
     ''' Compares one category for one computer and appends the unmatched entries to lstHardware.
     ''' Entries are matched only by the Value of their first item.
     ''' </summary>
-    Private Sub Hardware2(ByVal DomainName As String, ByVal Computername As String, ByVal hard As SysAdmin.Inventory.Hardware, ByVal PropertyName As String)
+    Private Sub CompareHardware(ByVal DomainName As String, ByVal Computername As String, ByVal hard As SysAdmin.Inventory.Hardware, ByVal PropertyName As String)
         Dim lstHwCurrent As List(Of List(Of SysAdmin.Inventory.HardwareListItem)) = New List(Of List(Of SysAdmin.Inventory.HardwareListItem))
         lstHwCurrent = hard.Properties(PropertyName)
 
