@@ -3,15 +3,15 @@ Imports Microsoft.Reporting.WinForms
 
 Public Partial Class ReportPreviewControl
     Private _mItem As Controls.ManagementListItem
-    Private rli As Extended.IReport
+    Private _Report As Extended.IReport
     Private _ParamValues As System.Collections.Generic.List(Of Extended.ReportParams)
 
     Public Sub Show(ByRef nav As Controls.NavigateControl, ByVal item As Controls.ManagementListItem)
         _mItem = item
         nav.Visibility = Windows.Visibility.Collapsed
-        rli = _mItem.Tag
+        _Report = _mItem.Tag
         Canvas1.Children.Clear()
-        If IsNothing(rli.Params) Then
+        If IsNothing(_Report.Params) Then
             Dim tb As New TextBlock
             tb.Text = My.Resources.Resource.ReportDoesntContainParametersLabel
             Canvas1.Children.Add(tb)
@@ -21,7 +21,7 @@ Public Partial Class ReportPreviewControl
             fp.VerticalAlignment = Windows.VerticalAlignment.Top
             fp.LabelControlSpacing = 10
             fp.RowSpacing = 7
-            For Each rp In rli.Params
+            For Each rp In _Report.Params
                 Dim ltb As New TextBlock
                 ltb.Text = rp.Label
                 ltb.Tag = rp.Name
@@ -47,7 +47,7 @@ Public Partial Class ReportPreviewControl
     Public Delegate Function AsyncMethodHandler() As System.Collections.IList
 
     Private Function Generate() As System.Collections.IList
-        Return rli.Results(_mItem.DomainName, _ParamValues)
+        Return _Report.Results(_mItem.DomainName, _ParamValues)
     End Function
     Private Sub btnGenerate_Click() Handles btnGenerate.Click
         btnPrint.IsEnabled = False
@@ -56,11 +56,11 @@ Public Partial Class ReportPreviewControl
     End Sub
     Sub View(ByVal Name As String, ByVal Description As String, lst As System.Collections.IList, ByVal Template As String)
         Try
-            Dim ComputerList As New System.Windows.Forms.BindingSource
-            ComputerList.DataSource = lst
+            Dim ReportData As New System.Windows.Forms.BindingSource
+            ReportData.DataSource = lst
             Dim rprtSrc As New ReportDataSource
             rprtSrc.Name = "DataSet1"
-            rprtSrc.Value = ComputerList
+            rprtSrc.Value = ReportData
             ReportViewer1.LocalReport.DataSources.Clear()
             ReportViewer1.LocalReport.DataSources.Add(rprtSrc)
             ReportViewer1.LocalReport.ReportPath = "Templates\" & Template
@@ -117,8 +117,8 @@ Public Partial Class ReportPreviewControl
     End Sub
 
     Sub UpdateUIIndicators(ByVal Result As System.Collections.IList)
-        If rli.Status = Extended.Reports.ReportStatuses.OK Then
-            View(rli.Name, rli.ResultDescription, Result, rli.Template)
+        If _Report.Status = Extended.Reports.ReportStatuses.OK Then
+            View(_Report.Name, _Report.ResultDescription, Result, _Report.Template)
         Else
             Controls.Notification.Show(My.Resources.Resource.ErrorMessage, Controls.NotificationControl.Statuses.Err)
         End If
@@ -128,15 +128,15 @@ Public Partial Class ReportPreviewControl
         Dim ret As New System.Collections.Generic.List(Of Extended.ReportParams)
         Try
             Dim cnv As Controls.FormPanel = Canvas1.Children(0)
-            For i = 0 To rli.Params.Count - 1
+            For i = 0 To _Report.Params.Count - 1
                 For j = 0 To cnv.Children.Count - 2 Step 2
                     Dim tb As TextBlock = cnv.Children(j)
-                    If tb.Tag.ToString.ToLower = rli.Params(i).Name.ToLower Then
+                    If tb.Tag.ToString.ToLower = _Report.Params(i).Name.ToLower Then
                         Dim cnt As IParameterControl = cnv.Children(j + 1)
                         Dim rp As New Extended.ReportParams
-                        rp.Name = rli.Params(i).Name
-                        rp.Label = rli.Params(i).Label
-                        rp.Type = rli.Params(i).Type
+                        rp.Name = _Report.Params(i).Name
+                        rp.Label = _Report.Params(i).Label
+                        rp.Type = _Report.Params(i).Type
                         rp.Value = cnt.Value
                         ret.Add(rp)
                     End If
