@@ -12,7 +12,7 @@ Public Class UserAccountControl
     Public Property Lockout As Boolean
     Public Property PasswordNotRequired As Boolean
     Public Property PasswdCantChange As Boolean
-    Public Property EncryptedTextPwdAllOwed As Boolean
+    Public Property EncryptedTextPwdAllowed As Boolean
     Public Property TempDuplicateAccount As Boolean
     Public Property NormalAccount As Boolean
     Public Property InterDomainTrustAccount As Boolean

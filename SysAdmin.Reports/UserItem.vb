@@ -8,7 +8,7 @@ Public Class UserAccountControl
     Property Lockout As Boolean
     Property PasswordNotRequired As Boolean
     Property PasswdCantChange As Boolean
-    Property EncryptedTextPwdAllOwed As Boolean
+    Property EncryptedTextPwdAllowed As Boolean
     Property TempDuplicateAccount As Boolean
     Property NormalAccount As Boolean
     Property InterDomainTrustAccount As Boolean
