@@ -137,24 +137,24 @@ Public Class HardwareVerifyReport
         ' Whatever is left from the saved list was not found now.
         If lstHwSaved.Count > 0 Then
             For Each hwSaved As List(Of HardwareListItem) In lstHwSaved
-                Dim lvi As New HardwareVerifyListItem
-                lvi.ComputerName = Computername
-                lvi.Type = PropertyName
-                lvi.Value = hwSaved.Item(0).Value
-                lvi.Action = "Deleted"
-                lstHardware.Add(lvi)
+                Dim item As New HardwareVerifyListItem
+                item.ComputerName = Computername
+                item.Type = PropertyName
+                item.Value = hwSaved.Item(0).Value
+                item.Action = "Deleted"
+                lstHardware.Add(item)
             Next
         End If
 
         ' Whatever is left from the current list was not in the saved inventory.
         If lstHwCurrent.Count > 0 Then
             For Each hwCurrent As List(Of SysAdmin.Inventory.HardwareListItem) In lstHwCurrent
-                Dim lvi As New HardwareVerifyListItem
-                lvi.ComputerName = Computername
-                lvi.Type = PropertyName
-                lvi.Value = hwCurrent.Item(0).Value
-                lvi.Action = "Installed"
-                lstHardware.Add(lvi)
+                Dim item As New HardwareVerifyListItem
+                item.ComputerName = Computername
+                item.Type = PropertyName
+                item.Value = hwCurrent.Item(0).Value
+                item.Action = "Installed"
+                lstHardware.Add(item)
             Next
         End If
 

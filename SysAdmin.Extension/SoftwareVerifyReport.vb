@@ -79,25 +79,25 @@ Public Class SoftwareVerifyReport
 
             If LstSoftwares.Count > 0 Then
                 For Each sw As SoftwareListItem In LstSoftwares
-                    Dim listview As New SoftwareVerifyListItem
-                    listview.ComputerName = _CompName
-                    listview.Name = sw.Name
-                    listview.Version = sw.Version
-                    listview.Publisher = sw.Publisher
-                    listview.Action = "Deleted"
-                    Software.Add(listview)
+                    Dim item As New SoftwareVerifyListItem
+                    item.ComputerName = _CompName
+                    item.Name = sw.Name
+                    item.Version = sw.Version
+                    item.Publisher = sw.Publisher
+                    item.Action = "Deleted"
+                    Software.Add(item)
                 Next
             End If
 
             If _softwareWMI.Count > 0 Then
                 For Each sw As SysAdmin.Inventory.SoftwareListItem In _softwareWMI
-                    Dim listview As New SoftwareVerifyListItem
-                    listview.ComputerName = _CompName
-                    listview.Name = sw.Name
-                    listview.Version = sw.Version
-                    listview.Publisher = sw.Publisher
-                    listview.Action = "Installed"
-                    Software.Add(listview)
+                    Dim item As New SoftwareVerifyListItem
+                    item.ComputerName = _CompName
+                    item.Name = sw.Name
+                    item.Version = sw.Version
+                    item.Publisher = sw.Publisher
+                    item.Action = "Installed"
+                    Software.Add(item)
                 Next
 
             End If
