@@ -32,17 +32,14 @@ Public Class SoftwareVerifyReport
             _CompName = _CompName.Replace(String.Concat(".", DomainName), "")
 
             'then wmi
-            Dim lstWMI As New List(Of SysAdmin.Inventory.SoftwareListItem)
             Dim Softwares As New SysAdmin.Inventory.Software
             Dim _softwareWMI As New List(Of SysAdmin.Inventory.SoftwareListItem)
             ' This is the live list. Matched entries are removed from it, and what remains becomes
             ' the Installed rows.
             _softwareWMI = Softwares.ListWMI(DomainName, _CompName)
-            lstWMI = _softwareWMI
 
 
             'lets load the saved softwares
-            Dim _computers As New Computers
             Dim LstSoftwares As New List(Of SoftwareListItem)
             Dim _SoftwareDB As New SysAdmin.Inventory.InventoryDB(Of List(Of SoftwareListItem))
             _SoftwareDB.Init(DomainName, _CompName, "software")
@@ -82,25 +79,25 @@ Public Class SoftwareVerifyReport
 
             If LstSoftwares.Count > 0 Then
                 For Each sw As SoftwareListItem In LstSoftwares
-                    Dim listview As New SoftwareVerifyListItem
-                    listview.ComputerName = _CompName
-                    listview.Name = sw.Name
-                    listview.Version = sw.Version
-                    listview.Publisher = sw.Publisher
-                    listview.Action = "Deleted"
-                    Software.Add(listview)
+                    Dim item As New SoftwareVerifyListItem
+                    item.ComputerName = _CompName
+                    item.Name = sw.Name
+                    item.Version = sw.Version
+                    item.Publisher = sw.Publisher
+                    item.Action = "Deleted"
+                    Software.Add(item)
                 Next
             End If
 
             If _softwareWMI.Count > 0 Then
                 For Each sw As SysAdmin.Inventory.SoftwareListItem In _softwareWMI
-                    Dim listview As New SoftwareVerifyListItem
-                    listview.ComputerName = _CompName
-                    listview.Name = sw.Name
-                    listview.Version = sw.Version
-                    listview.Publisher = sw.Publisher
-                    listview.Action = "Installed"
-                    Software.Add(listview)
+                    Dim item As New SoftwareVerifyListItem
+                    item.ComputerName = _CompName
+                    item.Name = sw.Name
+                    item.Version = sw.Version
+                    item.Publisher = sw.Publisher
+                    item.Action = "Installed"
+                    Software.Add(item)
                 Next
 
             End If
