@@ -82,49 +82,49 @@ Public Class Win32_Keyboard
         Dim items() As String = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
 
         For Index As Integer = 0 To items.Length - 1
-            Dim B As String = ""
+            Dim codeText As String = ""
             ' Each piece must be a whole decimal number within Int32 range. Text like "x"
             ' throws FormatException, and a value past Int32 throws OverflowException. Nothing is
             ' caught here, so the exception reaches the caller.
             Select Case Convert.ToInt32(items(Index))
                 Case 0
-                    B = "Unknown"
+                    codeText = "Unknown"
 
                 Case 1
-                    B = "Other"
+                    codeText = "Other"
 
                 Case 2
-                    B = "Sequential Access"
+                    codeText = "Sequential Access"
 
                 Case 3
-                    B = "Random Access"
+                    codeText = "Random Access"
 
                 Case 4
-                    B = "Supports Writing"
+                    codeText = "Supports Writing"
 
                 Case 5
-                    B = "Encryption"
+                    codeText = "Encryption"
 
                 Case 6
-                    B = "Compression"
+                    codeText = "Compression"
 
                 Case 7
-                    B = "Supports Removable Media"
+                    codeText = "Supports Removable Media"
 
                 Case 8
-                    B = "Manual Cleaning"
+                    codeText = "Manual Cleaning"
 
                 Case 9
-                    B = "Automatic Cleaning"
+                    codeText = "Automatic Cleaning"
 
                 Case 10
-                    B = "SMART Notification"
+                    codeText = "SMART Notification"
 
                 Case 11
-                    B = "Supports Dual-Sided Media"
+                    codeText = "Supports Dual-Sided Media"
 
                 Case 12
-                    B = "Ejection Prior to Drive Dismount Not Required"
+                    codeText = "Ejection Prior to Drive Dismount Not Required"
 
             End Select
             ' Only elements before the last get a line break, so the result has no trailing
@@ -132,9 +132,9 @@ Public Class Win32_Keyboard
             ' unlisted code still takes its line, so "4;99;7" gives three lines with an empty
             ' middle one. Duplicate codes repeat their line.
             If Index = items.Length - 1 Then
-                VReturn &= B
+                VReturn &= codeText
             Else
-                VReturn &= B & vbNewLine
+                VReturn &= codeText & vbNewLine
             End If
         Next Index
 
@@ -429,55 +429,55 @@ Public Class Win32_MotherboardDevice
         Dim items() As String = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
 
         For Index As Integer = 0 To items.Length - 1
-            Dim B As String = ""
+            Dim codeText As String = ""
             ' Convert.ToInt32 throws on a non-numeric piece. It also throws on a value
             ' outside Int32 range, and nothing here catches it.
             Select Case Convert.ToInt32(items(Index))
                 Case 0
-                    B = "Unknown"
+                    codeText = "Unknown"
 
                 Case 1
-                    B = "Other"
+                    codeText = "Other"
 
                 Case 2
-                    B = "Sequential Access"
+                    codeText = "Sequential Access"
 
                 Case 3
-                    B = "Random Access"
+                    codeText = "Random Access"
 
                 Case 4
-                    B = "Supports Writing"
+                    codeText = "Supports Writing"
 
                 Case 5
-                    B = "Encryption"
+                    codeText = "Encryption"
 
                 Case 6
-                    B = "Compression"
+                    codeText = "Compression"
 
                 Case 7
-                    B = "Supports Removable Media"
+                    codeText = "Supports Removable Media"
 
                 Case 8
-                    B = "Manual Cleaning"
+                    codeText = "Manual Cleaning"
 
                 Case 9
-                    B = "Automatic Cleaning"
+                    codeText = "Automatic Cleaning"
 
                 Case 10
-                    B = "SMART Notification"
+                    codeText = "SMART Notification"
 
                 Case 11
-                    B = "Supports Dual-Sided Media"
+                    codeText = "Supports Dual-Sided Media"
 
                 Case 12
-                    B = "Ejection Prior to Drive Dismount Not Required"
+                    codeText = "Ejection Prior to Drive Dismount Not Required"
 
             End Select
             ' The last element is appended without vbNewLine, so "2;3" yields exactly two lines.
             If Index = items.Length - 1 Then
-                VReturn &= B
+                VReturn &= codeText
             Else
-                VReturn &= B & vbNewLine
+                VReturn &= codeText & vbNewLine
             End If
         Next Index
 
@@ -737,56 +737,56 @@ Public Class Win32_NetworkAdapter
         Dim items() As String = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
 
         For Index As Integer = 0 To items.Length - 1
-            Dim B As String = ""
+            Dim codeText As String = ""
             ' Throws FormatException or OverflowException for a piece that is not a whole Int32.
             ' Unlisted numbers only add an empty line.
             Select Case Convert.ToInt32(items(Index))
                 Case 0
-                    B = "Unknown"
+                    codeText = "Unknown"
 
                 Case 1
-                    B = "Other"
+                    codeText = "Other"
 
                 Case 2
-                    B = "Sequential Access"
+                    codeText = "Sequential Access"
 
                 Case 3
-                    B = "Random Access"
+                    codeText = "Random Access"
 
                 Case 4
-                    B = "Supports Writing"
+                    codeText = "Supports Writing"
 
                 Case 5
-                    B = "Encryption"
+                    codeText = "Encryption"
 
                 Case 6
-                    B = "Compression"
+                    codeText = "Compression"
 
                 Case 7
-                    B = "Supports Removable Media"
+                    codeText = "Supports Removable Media"
 
                 Case 8
-                    B = "Manual Cleaning"
+                    codeText = "Manual Cleaning"
 
                 Case 9
-                    B = "Automatic Cleaning"
+                    codeText = "Automatic Cleaning"
 
                 Case 10
-                    B = "SMART Notification"
+                    codeText = "SMART Notification"
 
                 Case 11
-                    B = "Supports Dual-Sided Media"
+                    codeText = "Supports Dual-Sided Media"
 
                 Case 12
-                    B = "Ejection Prior to Drive Dismount Not Required"
+                    codeText = "Ejection Prior to Drive Dismount Not Required"
 
             End Select
             ' No newline follows the last element, so a single code such as "5" returns
             ' "Encryption" with no line break.
             If Index = items.Length - 1 Then
-                VReturn &= B
+                VReturn &= codeText
             Else
-                VReturn &= B & vbNewLine
+                VReturn &= codeText & vbNewLine
             End If
         Next Index
 

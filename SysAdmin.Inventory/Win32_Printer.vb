@@ -60,7 +60,7 @@ Public Class Win32_Printer
         Dim result As String = ""
         Dim items() As String
         Dim Counter As Int32
-        Dim Value2 As String
+        Dim codeText As String
 
         ' Value must be a non-null, semicolon-separated list of integer codes, such as "2;3;4". A
         ' null Value fails at Split with a NullReferenceException. The empty pieces of an empty
@@ -72,55 +72,55 @@ Public Class Win32_Printer
         For Counter = 0 To items.Length - 1
             ' The text is reset for every element. Without this, an unmapped code would repeat the
             ' previous element's text instead of producing an empty line.
-            Value2 = ""
+            codeText = ""
             ' The table from 0 to 21 is repeated verbatim in CurrentCapabilities and
             ' DefaultCapabilities. A code added or renamed here needs the same change in both, or
             ' the three outputs will disagree.
             Select Case Convert.ToInt32(items(Counter))
                 Case 0
-                    Value2 = "Unknown"
+                    codeText = "Unknown"
                 Case 1
-                    Value2 = "Other"
+                    codeText = "Other"
                 Case 2
-                    Value2 = "Color Printing"
+                    codeText = "Color Printing"
                 Case 3
-                    Value2 = "Duplex Printing"
+                    codeText = "Duplex Printing"
                 Case 4
-                    Value2 = "Copies"
+                    codeText = "Copies"
                 Case 5
-                    Value2 = "Collation"
+                    codeText = "Collation"
                 Case 6
-                    Value2 = "Stapling"
+                    codeText = "Stapling"
                 Case 7
-                    Value2 = "Transparency Printing"
+                    codeText = "Transparency Printing"
                 Case 8
-                    Value2 = "Punch"
+                    codeText = "Punch"
                 Case 9
-                    Value2 = "Cover"
+                    codeText = "Cover"
                 Case 10
-                    Value2 = "Bind"
+                    codeText = "Bind"
                 Case 11
-                    Value2 = "Black and White Printing"
+                    codeText = "Black and White Printing"
                 Case 12
-                    Value2 = "One-Sided"
+                    codeText = "One-Sided"
                 Case 13
-                    Value2 = "Two-Sided Long Edge"
+                    codeText = "Two-Sided Long Edge"
                 Case 14
-                    Value2 = "Two-Sided Short Edge"
+                    codeText = "Two-Sided Short Edge"
                 Case 15
-                    Value2 = "Portrait"
+                    codeText = "Portrait"
                 Case 16
-                    Value2 = "Landscape"
+                    codeText = "Landscape"
                 Case 17
-                    Value2 = "Reverse Portrait"
+                    codeText = "Reverse Portrait"
                 Case 18
-                    Value2 = "Reverse Landscape"
+                    codeText = "Reverse Landscape"
                 Case 19
-                    Value2 = "Quality High"
+                    codeText = "Quality High"
                 Case 20
-                    Value2 = "Quality Normal"
+                    codeText = "Quality Normal"
                 Case 21
-                    Value2 = "Quality Low"
+                    codeText = "Quality Low"
             End Select
             ' The line break goes between items, never after the last one. For example, "2;3"
             ' gives "Color Printing", a CRLF, then "Duplex Printing", with no trailing break.
@@ -128,9 +128,9 @@ Public Class Win32_Printer
             ' unmapped code still takes its line: "2;99;3" gives "Color Printing", an empty line,
             ' then "Duplex Printing".
             If Counter = items.Length - 1 Then
-                result &= Value2
+                result &= codeText
             Else
-                result = result & Value2 & vbCrLf
+                result = result & codeText & vbCrLf
             End If
         Next Counter
 
@@ -274,65 +274,65 @@ Public Class Win32_Printer
         Dim result As String = ""
         Dim items() As String
         Dim Counter As Int32
-        Dim Value2 As String
+        Dim codeText As String
 
         ' Same list contract as Capabilities. Empty pieces are skipped, a null Value or a
         ' non-numeric piece throws, and the texts are joined with CRLF and no trailing break.
         items = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         For Counter = 0 To items.Length - 1
-            Value2 = ""
+            codeText = ""
             ' This is the same 0 to 21 table as in Capabilities and DefaultCapabilities. Keep all
             ' three identical.
             Select Case Convert.ToInt32(items(Counter))
                 Case 0
-                    Value2 = "Unknown"
+                    codeText = "Unknown"
                 Case 1
-                    Value2 = "Other"
+                    codeText = "Other"
                 Case 2
-                    Value2 = "Color Printing"
+                    codeText = "Color Printing"
                 Case 3
-                    Value2 = "Duplex Printing"
+                    codeText = "Duplex Printing"
                 Case 4
-                    Value2 = "Copies"
+                    codeText = "Copies"
                 Case 5
-                    Value2 = "Collation"
+                    codeText = "Collation"
                 Case 6
-                    Value2 = "Stapling"
+                    codeText = "Stapling"
                 Case 7
-                    Value2 = "Transparency Printing"
+                    codeText = "Transparency Printing"
                 Case 8
-                    Value2 = "Punch"
+                    codeText = "Punch"
                 Case 9
-                    Value2 = "Cover"
+                    codeText = "Cover"
                 Case 10
-                    Value2 = "Bind"
+                    codeText = "Bind"
                 Case 11
-                    Value2 = "Black and White Printing"
+                    codeText = "Black and White Printing"
                 Case 12
-                    Value2 = "One-Sided"
+                    codeText = "One-Sided"
                 Case 13
-                    Value2 = "Two-Sided Long Edge"
+                    codeText = "Two-Sided Long Edge"
                 Case 14
-                    Value2 = "Two-Sided Short Edge"
+                    codeText = "Two-Sided Short Edge"
                 Case 15
-                    Value2 = "Portrait"
+                    codeText = "Portrait"
                 Case 16
-                    Value2 = "Landscape"
+                    codeText = "Landscape"
                 Case 17
-                    Value2 = "Reverse Portrait"
+                    codeText = "Reverse Portrait"
                 Case 18
-                    Value2 = "Reverse Landscape"
+                    codeText = "Reverse Landscape"
                 Case 19
-                    Value2 = "Quality High"
+                    codeText = "Quality High"
                 Case 20
-                    Value2 = "Quality Normal"
+                    codeText = "Quality Normal"
                 Case 21
-                    Value2 = "Quality Low"
+                    codeText = "Quality Low"
             End Select
             If Counter = items.Length - 1 Then
-                result &= Value2
+                result &= codeText
             Else
-                result = result & Value2 & vbCrLf
+                result = result & codeText & vbCrLf
             End If
         Next Counter
 
@@ -458,65 +458,65 @@ Public Class Win32_Printer
         Dim result As String = ""
         Dim items() As String
         Dim Counter As Int32
-        Dim Value2 As String
+        Dim codeText As String
 
         ' Same list contract as Capabilities. Empty pieces are skipped, a null Value or a
         ' non-numeric piece throws, and the texts are joined with CRLF and no trailing break.
         items = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         For Counter = 0 To items.Length - 1
-            Value2 = ""
+            codeText = ""
             ' This is the same 0 to 21 table as in Capabilities and CurrentCapabilities. Keep all
             ' three identical.
             Select Case Convert.ToInt32(items(Counter))
                 Case 0
-                    Value2 = "Unknown"
+                    codeText = "Unknown"
                 Case 1
-                    Value2 = "Other"
+                    codeText = "Other"
                 Case 2
-                    Value2 = "Color Printing"
+                    codeText = "Color Printing"
                 Case 3
-                    Value2 = "Duplex Printing"
+                    codeText = "Duplex Printing"
                 Case 4
-                    Value2 = "Copies"
+                    codeText = "Copies"
                 Case 5
-                    Value2 = "Collation"
+                    codeText = "Collation"
                 Case 6
-                    Value2 = "Stapling"
+                    codeText = "Stapling"
                 Case 7
-                    Value2 = "Transparency Printing"
+                    codeText = "Transparency Printing"
                 Case 8
-                    Value2 = "Punch"
+                    codeText = "Punch"
                 Case 9
-                    Value2 = "Cover"
+                    codeText = "Cover"
                 Case 10
-                    Value2 = "Bind"
+                    codeText = "Bind"
                 Case 11
-                    Value2 = "Black and White Printing"
+                    codeText = "Black and White Printing"
                 Case 12
-                    Value2 = "One-Sided"
+                    codeText = "One-Sided"
                 Case 13
-                    Value2 = "Two-Sided Long Edge"
+                    codeText = "Two-Sided Long Edge"
                 Case 14
-                    Value2 = "Two-Sided Short Edge"
+                    codeText = "Two-Sided Short Edge"
                 Case 15
-                    Value2 = "Portrait"
+                    codeText = "Portrait"
                 Case 16
-                    Value2 = "Landscape"
+                    codeText = "Landscape"
                 Case 17
-                    Value2 = "Reverse Portrait"
+                    codeText = "Reverse Portrait"
                 Case 18
-                    Value2 = "Reverse Landscape"
+                    codeText = "Reverse Landscape"
                 Case 19
-                    Value2 = "Quality High"
+                    codeText = "Quality High"
                 Case 20
-                    Value2 = "Quality Normal"
+                    codeText = "Quality Normal"
                 Case 21
-                    Value2 = "Quality Low"
+                    codeText = "Quality Low"
             End Select
             If Counter = items.Length - 1 Then
-                result &= Value2
+                result &= codeText
             Else
-                result = result & Value2 & vbCrLf
+                result = result & codeText & vbCrLf
             End If
         Next Counter
 
@@ -777,122 +777,122 @@ Public Class Win32_Printer
         Dim result As String = ""
         Dim items() As String
         Dim Counter As Int32
-        Dim Value2 As String
+        Dim codeText As String
 
         ' Same list contract as Capabilities. Empty pieces are skipped, a null Value or a
         ' non-numeric piece throws, and the texts are joined with CRLF and no trailing break.
         items = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         For Counter = 0 To items.Length - 1
-            Value2 = ""
+            codeText = ""
             ' Language codes start at 1, so an element "0" produces an empty line in the output.
             ' In the capability lists, by contrast, 0 maps to "Unknown". This table must stay in
             ' step with CurrentLanguage and DefaultLanguage.
             Select Case Convert.ToInt32(items(Counter))
                 Case 1
-                    Value2 = "Other"
+                    codeText = "Other"
                 Case 2
-                    Value2 = "Unknown"
+                    codeText = "Unknown"
                 Case 3
-                    Value2 = "PCL"
+                    codeText = "PCL"
                 Case 4
-                    Value2 = "HPGL"
+                    codeText = "HPGL"
                 Case 5
-                    Value2 = "PJL"
+                    codeText = "PJL"
                 Case 6
-                    Value2 = "PS"
+                    codeText = "PS"
                 Case 7
-                    Value2 = "PSPrinter"
+                    codeText = "PSPrinter"
                 Case 8
-                    Value2 = "IPDS"
+                    codeText = "IPDS"
                 Case 9
-                    Value2 = "PPDS"
+                    codeText = "PPDS"
                 Case 10
-                    Value2 = "EscapeP"
+                    codeText = "EscapeP"
                 Case 11
-                    Value2 = "Epson"
+                    codeText = "Epson"
                 Case 12
-                    Value2 = "DDIF"
+                    codeText = "DDIF"
                 Case 13
-                    Value2 = "Interpress"
+                    codeText = "Interpress"
                 Case 14
-                    Value2 = "ISO6429"
+                    codeText = "ISO6429"
                 Case 15
-                    Value2 = "LineData"
+                    codeText = "LineData"
                 Case 16
-                    Value2 = "DODCA"
+                    codeText = "DODCA"
                 Case 17
-                    Value2 = "REGIS"
+                    codeText = "REGIS"
                 Case 18
-                    Value2 = "SCS"
+                    codeText = "SCS"
                 Case 19
-                    Value2 = "SPDL"
+                    codeText = "SPDL"
                 Case 20
-                    Value2 = "TEK4014"
+                    codeText = "TEK4014"
                 Case 21
-                    Value2 = "PDS"
+                    codeText = "PDS"
                 Case 22
-                    Value2 = "IGP"
+                    codeText = "IGP"
                 Case 23
-                    Value2 = "CodeV"
+                    codeText = "CodeV"
                 Case 24
-                    Value2 = "DSCDSE"
+                    codeText = "DSCDSE"
                 Case 25
-                    Value2 = "WPS"
+                    codeText = "WPS"
                 Case 26
-                    Value2 = "LN03"
+                    codeText = "LN03"
                 Case 27
-                    Value2 = "CCITT"
+                    codeText = "CCITT"
                 Case 28
-                    Value2 = "QUIC"
+                    codeText = "QUIC"
                 Case 29
-                    Value2 = "CPAP"
+                    codeText = "CPAP"
                 Case 30
-                    Value2 = "DecPPL"
+                    codeText = "DecPPL"
                 Case 31
-                    Value2 = "SimpleText"
+                    codeText = "SimpleText"
                 Case 32
-                    Value2 = "NPAP"
+                    codeText = "NPAP"
                 Case 33
-                    Value2 = "DOC"
+                    codeText = "DOC"
                 Case 34
-                    Value2 = "imPress"
+                    codeText = "imPress"
                 Case 35
-                    Value2 = "Pinwriter"
+                    codeText = "Pinwriter"
                 Case 36
-                    Value2 = "NPDL"
+                    codeText = "NPDL"
                 Case 37
-                    Value2 = "NEC201PL"
+                    codeText = "NEC201PL"
                 Case 38
-                    Value2 = "Automatic"
+                    codeText = "Automatic"
                 Case 39
-                    Value2 = "Pages"
+                    codeText = "Pages"
                 Case 40
-                    Value2 = "LIPS"
+                    codeText = "LIPS"
                 Case 41
-                    Value2 = "TIFF"
+                    codeText = "TIFF"
                 Case 42
-                    Value2 = "Diagnostic"
+                    codeText = "Diagnostic"
                 Case 43
-                    Value2 = "CaPSL"
+                    codeText = "CaPSL"
                 Case 44
-                    Value2 = "EXCL"
+                    codeText = "EXCL"
                 Case 45
-                    Value2 = "LCDS"
+                    codeText = "LCDS"
                 Case 46
-                    Value2 = "XES"
+                    codeText = "XES"
                 Case 47
-                    Value2 = "MIME"
+                    codeText = "MIME"
                 Case 48
-                    Value2 = "XPS"
+                    codeText = "XPS"
                 Case 49
-                    Value2 = "HPGL2"
+                    codeText = "HPGL2"
                 Case 50
-                    Value2 = "PCLXL"
+                    codeText = "PCLXL"
             End Select
             If Counter = items.Length - 1 Then
-                result &= Value2
+                result &= codeText
             Else
-                result = result & Value2 & vbCrLf
+                result = result & codeText & vbCrLf
             End If
         Next Counter
 
@@ -972,141 +972,141 @@ Public Class Win32_Printer
         Dim result As String = ""
         Dim items() As String
         Dim Counter As Int32
-        Dim Value2 As String
+        Dim codeText As String
 
         ' Same list contract as Capabilities. Empty pieces are skipped, a null Value or a
         ' non-numeric piece throws, and the texts are joined with CRLF and no trailing break.
         items = Value.Split(New Char() {";"c}, StringSplitOptions.RemoveEmptyEntries)
         For Counter = 0 To items.Length - 1
-            Value2 = ""
+            codeText = ""
             ' Paper codes run from 0 to 59. Any element above 59, or below 0, yields an empty line
             ' rather than an exception.
             Select Case Convert.ToInt32(items(Counter))
                 Case 0
-                    Value2 = "Unknown"
+                    codeText = "Unknown"
                 Case 1
-                    Value2 = "Other"
+                    codeText = "Other"
                 Case 2
-                    Value2 = "A"
+                    codeText = "A"
                 Case 3
-                    Value2 = "B"
+                    codeText = "B"
                 Case 4
-                    Value2 = "C"
+                    codeText = "C"
                 Case 5
-                    Value2 = "D"
+                    codeText = "D"
                 Case 6
-                    Value2 = "E"
+                    codeText = "E"
                 Case 7
-                    Value2 = "Letter"
+                    codeText = "Letter"
                 Case 8
-                    Value2 = "Legal"
+                    codeText = "Legal"
                 Case 9
-                    Value2 = "NA-10x13-Envelope"
+                    codeText = "NA-10x13-Envelope"
                 Case 10
-                    Value2 = "NA-9x12-Envelope"
+                    codeText = "NA-9x12-Envelope"
                 Case 11
-                    Value2 = "NA-Number-10-Envelope"
+                    codeText = "NA-Number-10-Envelope"
                 Case 12
-                    Value2 = "NA-7x9-Envelope"
+                    codeText = "NA-7x9-Envelope"
                 Case 13
-                    Value2 = "NA-9x11-Envelope"
+                    codeText = "NA-9x11-Envelope"
                 Case 14
-                    Value2 = "NA-10x14-Envelope"
+                    codeText = "NA-10x14-Envelope"
                 Case 15
-                    Value2 = "NA-Number-9-Envelope"
+                    codeText = "NA-Number-9-Envelope"
                 Case 16
-                    Value2 = "NA-6x9-Envelope"
+                    codeText = "NA-6x9-Envelope"
                 Case 17
-                    Value2 = "NA-10x15-Envelope"
+                    codeText = "NA-10x15-Envelope"
                 Case 18
-                    Value2 = "A0"
+                    codeText = "A0"
                 Case 19
-                    Value2 = "A1"
+                    codeText = "A1"
                 Case 20
-                    Value2 = "A2"
+                    codeText = "A2"
                 Case 21
-                    Value2 = "A3"
+                    codeText = "A3"
                 Case 22
-                    Value2 = "A4"
+                    codeText = "A4"
                 Case 23
-                    Value2 = "A5"
+                    codeText = "A5"
                 Case 24
-                    Value2 = "A6"
+                    codeText = "A6"
                 Case 25
-                    Value2 = "A7"
+                    codeText = "A7"
                 Case 26
-                    Value2 = "A8"
+                    codeText = "A8"
                 Case 27
-                    Value2 = "A9A10"
+                    codeText = "A9A10"
                 Case 28
-                    Value2 = "B0"
+                    codeText = "B0"
                 Case 29
-                    Value2 = "B1"
+                    codeText = "B1"
                 Case 30
-                    Value2 = "B2"
+                    codeText = "B2"
                 Case 31
-                    Value2 = "B3"
+                    codeText = "B3"
                 Case 32
-                    Value2 = "B4"
+                    codeText = "B4"
                 Case 33
-                    Value2 = "B5"
+                    codeText = "B5"
                 Case 34
-                    Value2 = "B6"
+                    codeText = "B6"
                 Case 35
-                    Value2 = "B7"
+                    codeText = "B7"
                 Case 36
-                    Value2 = "B8"
+                    codeText = "B8"
                 Case 37
-                    Value2 = "B9"
+                    codeText = "B9"
                 Case 38
-                    Value2 = "B10"
+                    codeText = "B10"
                 Case 39
-                    Value2 = "C0"
+                    codeText = "C0"
                 Case 40
-                    Value2 = "C1"
+                    codeText = "C1"
                 Case 41
-                    Value2 = "C2"
+                    codeText = "C2"
                 Case 42
-                    Value2 = "C3"
+                    codeText = "C3"
                 Case 43
-                    Value2 = "C4"
+                    codeText = "C4"
                 Case 44
-                    Value2 = "C5"
+                    codeText = "C5"
                 Case 45
-                    Value2 = "C6"
+                    codeText = "C6"
                 Case 46
-                    Value2 = "C7"
+                    codeText = "C7"
                 Case 47
-                    Value2 = "C8"
+                    codeText = "C8"
                 Case 48
-                    Value2 = "ISO-Designated"
+                    codeText = "ISO-Designated"
                 Case 49
-                    Value2 = "JIS B0"
+                    codeText = "JIS B0"
                 Case 50
-                    Value2 = "JIS B1"
+                    codeText = "JIS B1"
                 Case 51
-                    Value2 = "JIS B2"
+                    codeText = "JIS B2"
                 Case 52
-                    Value2 = "JIS B3"
+                    codeText = "JIS B3"
                 Case 53
-                    Value2 = "JIS B4"
+                    codeText = "JIS B4"
                 Case 54
-                    Value2 = "JIS B5"
+                    codeText = "JIS B5"
                 Case 55
-                    Value2 = "JIS B6"
+                    codeText = "JIS B6"
                 Case 56
-                    Value2 = "JIS B7"
+                    codeText = "JIS B7"
                 Case 57
-                    Value2 = "JIS B8"
+                    codeText = "JIS B8"
                 Case 58
-                    Value2 = "JIS B9"
+                    codeText = "JIS B9"
                 Case 59
-                    Value2 = "JIS B10"
+                    codeText = "JIS B10"
             End Select
             If Counter = items.Length - 1 Then
-                result &= Value2
+                result &= codeText
             Else
-                result = result & Value2 & vbCrLf
+                result = result & codeText & vbCrLf
             End If
         Next Counter
 
