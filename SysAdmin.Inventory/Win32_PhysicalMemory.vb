@@ -1,9 +1,3 @@
-#Region " Imports "
-
-Imports S2 = SysAdmin.Extended.System.String
-
-#End Region ' Imports
-
 ''' <summary>
 ''' Holds only shared lookup functions with no state. Each maps one Integer code for a memory
 ''' module to display text. The text returned for an unmapped code is not the same in every
