@@ -179,6 +179,7 @@ Partial Public Class ScanControl
                 Await TaskEx.Delay(10)
             End If
 
+            hfProgress(StackPanel1)
             ' The share of the rows done so far, rounded once, so the last row gives exactly 100.
             ' An empty list never enters the loop, so Count is never zero here.
             rowShare = 100 / lstComputers.Count
